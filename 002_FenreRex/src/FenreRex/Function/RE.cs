@@ -1,0 +1,31 @@
+using System;
+using System.Text.RegularExpressions;
+
+
+using System.Windows.Forms;
+
+namespace FenreRex.Function
+{
+    class RE
+    {
+        //截取文件名 包括后缀 strText为文件完整路径
+        public string FileName(string strText)
+        {
+            string strName = "";
+            // With no backslash, LastIndexOf gives -1, so the whole string comes back. For
+            // example, C:\a\b.txt gives b.txt.
+            strName = strText.Substring(strText.LastIndexOf("\\") + 1);
+            return strName;
+        }
+        public string FilenameNOex(string strText)
+        {
+            string strName = "";
+            // Matches the first segment after a backslash, up to its first dot. C:\dir\photo.jpg
+            // gives photo, and no match gives an empty string.
+            string RegexString = @"(?<=\\)[^\\]*?(?=\.)";
+
+            strName = Regex.Match(strText, RegexString).ToString();
+            return strName;
+        }
+    }
+}

@@ -100,7 +100,7 @@ Public Class Form1
         For Each directories In psDirList
             ' Keeps only the last path segment, so "E:\SlideShowPhotos\Beach" gives "Beach".
             PSDir = StrReverse(directories)
-            PSDir = Strings.Left(PSDir, InStr(PSDir, "\") - 1)
+            PSDir = Strings.Left(PSDir, InStr(PSDir, IO.Path.DirectorySeparatorChar) - 1)
             PSDir = StrReverse(PSDir)
             Call CopyDirectory(directories, sDrive & trgPath & PSDir & "\")
         Next

@@ -25,7 +25,7 @@ Partial Public Class Form1
         ' Only the first seven characters are checked for "playing"; any other mode resets the
         ' play image and stops this timer, so polling ends once playback stops.
         If InStr(Mid(status, 1, 7), "playing") = 0 Then
-            PB_APlayButton.Image = System.Drawing.Image.FromFile(PathImages & "JPG\addL_Play_out.jpg")
+            PB_APlayButton.Image = System.Drawing.Image.FromFile(ImageFile(PathImages & "JPG\addL_Play_out.jpg"))
             Timer_MCI.Stop()
         End If
     End Sub
@@ -52,7 +52,7 @@ Partial Public Class Form1
             cmd.ExecuteNonQuery()
         Else
             If DeleteModify = True Then
-                Panel_IO.BackgroundImage = System.Drawing.Image.FromFile(Lanvovan.PathImages & "JPG\Panel_Modify_B.jpg")
+                Panel_IO.BackgroundImage = System.Drawing.Image.FromFile(ImageFile(Lanvovan.PathImages & "JPG\Panel_Modify_B.jpg"))
                 Panel_AddLyric.Location = New Point(16, 40)
                 Panel_AddLyric.Size = New Size(343, 406)
                 Panel_AddLyric.BringToFront()
@@ -76,7 +76,7 @@ Partial Public Class Form1
                     ' The sound controls are enabled only when a .wav named exactly after the
                     ' title exists in My-Sounds.
                     If IO.File.Exists(PathSound & "My-Sounds\" & ModifyLyric.GetValue(1).ToString & ".wav") Then
-                        PB_APlayButton.Image = System.Drawing.Image.FromFile(PathImages & "JPG\addl_play_ani.gif")
+                        PB_APlayButton.Image = System.Drawing.Image.FromFile(ImageFile(PathImages & "JPG\addl_play_ani.gif"))
                         PB_APlayButton.Enabled = True
                         PB_StopButton.Enabled = True
                     End If
@@ -201,9 +201,9 @@ Partial Public Class Form1
         Panel_ZoomedLyric.BringToFront()
         PB_PreviousButton.Enabled = True
         PB_PrintButton.Enabled = True
-        PB_PreviousButton.Image = System.Drawing.Image.FromFile(PathImages & "JPG\Previous_ani.gif")
-        PB_NextButton.Image = System.Drawing.Image.FromFile(PathImages & "JPG\next_ani.gif")
-        PB_PrintButton.Image = System.Drawing.Image.FromFile(PathImages & "JPG\print_ani.gif")
+        PB_PreviousButton.Image = System.Drawing.Image.FromFile(ImageFile(PathImages & "JPG\Previous_ani.gif"))
+        PB_NextButton.Image = System.Drawing.Image.FromFile(ImageFile(PathImages & "JPG\next_ani.gif"))
+        PB_PrintButton.Image = System.Drawing.Image.FromFile(ImageFile(PathImages & "JPG\print_ani.gif"))
         PB_NextButton.Enabled = True
         RecordLyric = 1
         SetLyric(True)
@@ -353,7 +353,7 @@ Partial Public Class Form1
             ' or png and playing a wav.
             Dim FileExtension As String = Microsoft.VisualBasic.Right(CStr(LB_Files.SelectedItem), 3).ToLower
             If InStr("jpggifpng", FileExtension) > 0 Then
-                PB_SelectedImage.Image = System.Drawing.Image.FromFile(CStr(TBX_Directory.Text & "\" + LB_Files.SelectedItem()))
+                PB_SelectedImage.Image = System.Drawing.Image.FromFile(ImageFile(CStr(TBX_Directory.Text & "\" + LB_Files.SelectedItem())))
             ElseIf FileExtension = "wav" Then
                 Dim sound As String = CStr(TBX_Directory.Text & "\" + LB_Files.SelectedItem())
                 PlaySound(sound, 1)

@@ -43,7 +43,7 @@ Partial Public Class Form1
                 CON.Open()
                 CMD.ExecuteNonQuery()
             Case True
-                Panel_IO.BackgroundImage = Image.FromFile(PathImages & "JPG\Panel_Modify_B.jpg")
+                Panel_IO.BackgroundImage = Image.FromFile(ImageFile(PathImages & "JPG\Panel_Modify_B.jpg"))
                 Panel_AddLyric.Location = New Point(16, 40)
                 Panel_AddLyric.Size = New Size(343, 406)
                 Panel_AddLyric.BringToFront()
@@ -67,7 +67,7 @@ Partial Public Class Form1
                     ' A .wav file under My-Sounds named after the title is what enables the play
                     ' and stop buttons for this lyric.
                     If System.IO.File.Exists(PathSound & "My-Sounds\" & DR.GetValue(1).ToString & ".wav") Then
-                        PB_APlayButton.Image = Image.FromFile(PathImages & "JPG\addl_play_ani.gif")
+                        PB_APlayButton.Image = Image.FromFile(ImageFile(PathImages & "JPG\addl_play_ani.gif"))
                         PB_APlayButton.Enabled = True
                         PB_StopButton.Enabled = True
                     End If
@@ -172,7 +172,7 @@ Partial Public Class Form1
                     ' its extension, e.g. "C:\S\Music\Song.mp3" -> "3pm.gnoS\S\:C" -> "3pm.gnoS"
                     ' -> "Song.mp3".
                     strSongTitle = StrReverse(strSongFiles(k))
-                    strSongTitle = Strings.Left(strSongTitle, InStr(strSongTitle, "\") - 1)
+                    strSongTitle = Strings.Left(strSongTitle, InStr(strSongTitle, IO.Path.DirectorySeparatorChar) - 1)
                     strSongTitle = StrReverse(strSongTitle)
                     ' Column 0 holds the 1-based row number, column 1 the file name, and column 2
                     ' starts as "no".
@@ -194,7 +194,7 @@ Partial Public Class Form1
 
                 For Each strFullPathName In CDFiles
                     strSongTitle = StrReverse(CDFiles(y))
-                    strSongTitle = Strings.Left(strSongTitle, InStr(strSongTitle, "\") - 1)
+                    strSongTitle = Strings.Left(strSongTitle, InStr(strSongTitle, IO.Path.DirectorySeparatorChar) - 1)
                     strSongTitle = StrReverse(strSongTitle)
                     ListView2.Items.Add((x + 1).ToString)
                     ' CD titles carry their 1-based position, e.g. the third file shows as "3:"
@@ -241,7 +241,7 @@ Partial Public Class Form1
             PB_JBCdList.Visible = True
         Else
         End If
-        PB_JBCdList.Image = Image.FromFile(PathImages & "Buttons\jukebox\Cd_in_out.jpg")
+        PB_JBCdList.Image = Image.FromFile(ImageFile(PathImages & "Buttons\jukebox\Cd_in_out.jpg"))
     End Function
 
 
@@ -338,11 +338,11 @@ Partial Public Class Form1
     End Function
 
     Private Sub PB_JBFirstSong_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBFirstSong.MouseEnter
-        PB_JBFirstSong.Image = Image.FromFile(PathImages & "Buttons\JukeBox\FirstSong_over.jpg")
+        PB_JBFirstSong.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\FirstSong_over.jpg"))
     End Sub
 
     Private Sub PB_JBFirstSong_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBFirstSong.MouseLeave
-        PB_JBFirstSong.Image = Image.FromFile(PathImages & "Buttons\JukeBox\FirstSong_out.jpg")
+        PB_JBFirstSong.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\FirstSong_out.jpg"))
     End Sub
 
     Private Sub PB_JBFirstSong_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBFirstSong.Click
@@ -353,11 +353,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub PB_JBLastSong_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBLastSong.MouseEnter
-        PB_JBLastSong.Image = Image.FromFile(PathImages & "Buttons\JukeBox\LastSong_over.jpg")
+        PB_JBLastSong.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\LastSong_over.jpg"))
     End Sub
 
     Private Sub PB_JBLastSong_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBLastSong.MouseLeave
-        PB_JBLastSong.Image = Image.FromFile(PathImages & "Buttons\JukeBox\LastSong_out.jpg")
+        PB_JBLastSong.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\LastSong_out.jpg"))
     End Sub
 
     Private Sub PB_JBLastSong_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBLastSong.Click
@@ -365,11 +365,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub PB_JBNext_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBNext.MouseEnter
-        PB_JBNext.Image = Image.FromFile(PathImages & "Buttons\JukeBox\next_over.jpg")
+        PB_JBNext.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\next_over.jpg"))
     End Sub
 
     Private Sub PB_JBNext_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBNext.MouseLeave
-        PB_JBNext.Image = Image.FromFile(PathImages & "Buttons\JukeBox\next_out.jpg")
+        PB_JBNext.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\next_out.jpg"))
     End Sub
 
     Private Sub PB_JBNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBNext.Click
@@ -377,14 +377,14 @@ Partial Public Class Form1
     End Sub
 
     Private Sub PB_JBPause_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBPause.MouseEnter
-        PB_JBPause.Image = Image.FromFile(PathImages & "Buttons\JukeBox\pause_over.jpg")
+        PB_JBPause.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\pause_over.jpg"))
     End Sub
 
     Private Sub PB_JBPause_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBPause.MouseLeave
         If PauseAni = False Then
-            PB_JBPause.Image = Image.FromFile(PathImages & "Buttons\JukeBox\pause_out.jpg")
+            PB_JBPause.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\pause_out.jpg"))
         Else
-            PB_JBPause.Image = Image.FromFile(PathImages & "Buttons\JukeBox\pause_ani.gif")
+            PB_JBPause.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\pause_ani.gif"))
         End If
 
     End Sub
@@ -401,7 +401,7 @@ Partial Public Class Form1
                 Me.Timer3.Enabled = True
                 Me.Timer3.Start()
                 Timer_CD.Enabled = True
-                PB_JBPause.Image = Image.FromFile(PathImages & "buttons\jukebox\pause_out.jpg")
+                PB_JBPause.Image = Image.FromFile(ImageFile(PathImages & "buttons\jukebox\pause_out.jpg"))
                 PauseAni = False
                 audioCD.cmdPlayCD()
             Else
@@ -409,18 +409,18 @@ Partial Public Class Form1
                 Me.Timer3.Stop()
                 Timer_CD.Enabled = False
                 audioCD.cmdPauseCD()
-                PB_JBPause.Image = Image.FromFile(PathImages & "buttons\jukebox\pause_ani.gif")
+                PB_JBPause.Image = Image.FromFile(ImageFile(PathImages & "buttons\jukebox\pause_ani.gif"))
                 PauseAni = True
 
             End If
         Else
             If AnySoundIsPlaying = True And PauseAni = False Then
-                PB_JBPause.Image = Image.FromFile(PathImages & "buttons\jukebox\pause_ani.gif")
+                PB_JBPause.Image = Image.FromFile(ImageFile(PathImages & "buttons\jukebox\pause_ani.gif"))
                 SoundPlayer.PauseFile()
                 PauseAni = True
             Else
                 If PauseAni = True Then
-                    PB_JBPause.Image = Image.FromFile(PathImages & "buttons\jukebox\pause_out.jpg")
+                    PB_JBPause.Image = Image.FromFile(ImageFile(PathImages & "buttons\jukebox\pause_out.jpg"))
                 Else
                 End If
                 SoundPlayer.PlayFile()
@@ -431,11 +431,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub PB_JBPlay_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBPlay.MouseEnter
-        PB_JBPlay.Image = Image.FromFile(PathImages & "Buttons\JukeBox\Play_over.jpg")
+        PB_JBPlay.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\Play_over.jpg"))
     End Sub
 
     Private Sub PB_JBPlay_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBPlay.MouseLeave
-        PB_JBPlay.Image = Image.FromFile(PathImages & "Buttons\JukeBox\Play_out.jpg")
+        PB_JBPlay.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\Play_out.jpg"))
     End Sub
 
     Private Sub PB_JBPlay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBPlay.Click
@@ -459,7 +459,7 @@ Partial Public Class Form1
             audioCD.cmdPlayCD()
 
             If PauseAni = True Then
-                PB_JBPause.Image = Image.FromFile(PathImages & "buttons\jukebox\pause_out.jpg")
+                PB_JBPause.Image = Image.FromFile(ImageFile(PathImages & "buttons\jukebox\pause_out.jpg"))
                 PauseAni = False
             End If
         Else
@@ -472,11 +472,11 @@ Partial Public Class Form1
     Private Sub PB_JBPlayMode_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBPlayMode.MouseEnter
         Select Case JB_PlayMode
             Case 0
-                PB_JBPlayMode.Image = Image.FromFile(PathImages & "Buttons\JukeBox\Normal_over.jpg")
+                PB_JBPlayMode.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\Normal_over.jpg"))
             Case 1
-                PB_JBPlayMode.Image = Image.FromFile(PathImages & "Buttons\JukeBox\Random_over.jpg")
+                PB_JBPlayMode.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\Random_over.jpg"))
             Case 2
-                PB_JBPlayMode.Image = Image.FromFile(PathImages & "Buttons\JukeBox\Continous_over.jpg")
+                PB_JBPlayMode.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\Continous_over.jpg"))
         End Select
 
     End Sub
@@ -484,11 +484,11 @@ Partial Public Class Form1
     Private Sub PB_JBPlayMode_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBPlayMode.MouseLeave
         Select Case JB_PlayMode
             Case 0
-                PB_JBPlayMode.Image = Image.FromFile(PathImages & "Buttons\JukeBox\Normal_out.jpg")
+                PB_JBPlayMode.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\Normal_out.jpg"))
             Case 1
-                PB_JBPlayMode.Image = Image.FromFile(PathImages & "Buttons\JukeBox\Random_out.jpg")
+                PB_JBPlayMode.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\Random_out.jpg"))
             Case 2
-                PB_JBPlayMode.Image = Image.FromFile(PathImages & "Buttons\JukeBox\Continous_out.jpg")
+                PB_JBPlayMode.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\Continous_out.jpg"))
         End Select
 
     End Sub
@@ -503,7 +503,7 @@ Partial Public Class Form1
         ' being entered.
         Select Case JB_PlayMode
             Case 0
-                PB_JBPlayMode.Image = Image.FromFile(PathImages & "Buttons\JukeBox\Random_out.jpg")
+                PB_JBPlayMode.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\Random_out.jpg"))
                 If JB_RandomPlay = True Then
                     JB_RandomPlay = False
                 Else
@@ -512,11 +512,11 @@ Partial Public Class Form1
                 JB_PlayMode = 1
                 Pms = "Random"
             Case 1
-                PB_JBPlayMode.Image = Image.FromFile(PathImages & "Buttons\JukeBox\Continous_out.jpg")
+                PB_JBPlayMode.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\Continous_out.jpg"))
                 JB_PlayMode = 2
                 Pms = "Continous"
             Case 2
-                PB_JBPlayMode.Image = Image.FromFile(PathImages & "Buttons\JukeBox\Normal_out.jpg")
+                PB_JBPlayMode.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\Normal_out.jpg"))
                 If SetPlayingFrom = False Then
 
                     If SoundPlayer.isFileOpen = True Then
@@ -552,11 +552,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub PB_JBPrevious_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBPrevious.MouseEnter
-        PB_JBPrevious.Image = Image.FromFile(PathImages & "Buttons\JukeBox\previous_over.jpg")
+        PB_JBPrevious.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\previous_over.jpg"))
     End Sub
 
     Private Sub PB_JBPrevious_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBPrevious.MouseLeave
-        PB_JBPrevious.Image = Image.FromFile(PathImages & "Buttons\JukeBox\Previous_out.jpg")
+        PB_JBPrevious.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\Previous_out.jpg"))
     End Sub
 
     Private Sub PB_JBPrevious_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBPrevious.Click
@@ -564,11 +564,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub PB_JBStop_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBStop.MouseEnter
-        PB_JBStop.Image = Image.FromFile(PathImages & "Buttons\JukeBox\stop_over.jpg")
+        PB_JBStop.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\stop_over.jpg"))
     End Sub
 
     Private Sub PB_JBStop_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBStop.MouseLeave
-        PB_JBStop.Image = Image.FromFile(PathImages & "Buttons\JukeBox\Stop_out.jpg")
+        PB_JBStop.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\Stop_out.jpg"))
     End Sub
 
     ''' <summary>
@@ -590,7 +590,7 @@ Partial Public Class Form1
         Me.SoundPlayer.CloseFile()
         AnySoundIsPlaying = False
         If PauseAni = True Then
-            PB_JBPause.Image = Image.FromFile(PathImages & "BUttons\jukebox\Pause_out.jpg")
+            PB_JBPause.Image = Image.FromFile(ImageFile(PathImages & "BUttons\jukebox\Pause_out.jpg"))
             PauseAni = False
         End If
         ShowHideTrackInfo(False)
@@ -600,7 +600,7 @@ Partial Public Class Form1
     Private Sub Panel_JukeBox_VisibleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Panel_JukeBox.VisibleChanged
         If Me.Panel_JukeBox.Visible = True Then
             JB_OnOff = True
-            PB_JBOnOff.Image = Image.FromFile(PathImages & "buttons\jukebox\OnoffOn_over.jpg")
+            PB_JBOnOff.Image = Image.FromFile(ImageFile(PathImages & "buttons\jukebox\OnoffOn_over.jpg"))
             checkCDPlayerStatus()
             PB_JBPlay.Enabled = True
             ShowHideTrackInfo(True)
@@ -615,14 +615,14 @@ Partial Public Class Form1
 
     Private Sub PB_JBOnOff_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBOnOff.MouseEnter
         If JB_OnOff = True Then
-            PB_JBOnOff.Image = Image.FromFile(PathImages & "buttons\jukebox\OnOffOff_over.jpg")
+            PB_JBOnOff.Image = Image.FromFile(ImageFile(PathImages & "buttons\jukebox\OnOffOff_over.jpg"))
         End If
 
     End Sub
 
     Private Sub PB_JBOnOff_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBOnOff.MouseLeave
         If JB_OnOff = True Then
-            PB_JBOnOff.Image = Image.FromFile(PathImages & "buttons\jukebox\OnOffOn_over.jpg")
+            PB_JBOnOff.Image = Image.FromFile(ImageFile(PathImages & "buttons\jukebox\OnOffOn_over.jpg"))
         End If
     End Sub
 
@@ -669,8 +669,8 @@ Partial Public Class Form1
             If CBool(audioCD.chkIsAudioCDDiskInDrive = True) Then
                 ' Set the total tracks to play.
 
-                JB_CDTotalTracks = audioCD.tracksGetTheTotalNumberOfTracks
-                JB_CDCurrentPlayingTrack = 0  ' Set this to the beginning.
+                CDNumberTracks = audioCD.tracksGetTheTotalNumberOfTracks
+                CDCurrentTrack = 0  ' Set this to the beginning.
                 ' Put the Tray Head to Track 0 to start playing the disk.
                 audioCD.cmdSeekToBeginningOfCD()
                 Me.PB_JBCdEject.Visible = True
@@ -725,37 +725,37 @@ Partial Public Class Form1
     End Sub
 
     Private Sub PB_JBCdEject_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBCdEject.MouseEnter
-        PB_JBCdEject.Image = Image.FromFile(PathImages & "buttons\jukebox\Eject_over.jpg")
+        PB_JBCdEject.Image = Image.FromFile(ImageFile(PathImages & "buttons\jukebox\Eject_over.jpg"))
     End Sub
 
     Private Sub PB_JBCdEject_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBCdEject.MouseLeave
-        PB_JBCdEject.Image = Image.FromFile(PathImages & "buttons\jukebox\Eject_out.jpg")
+        PB_JBCdEject.Image = Image.FromFile(ImageFile(PathImages & "buttons\jukebox\Eject_out.jpg"))
     End Sub
 
     Private Sub PB_JBCdList_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBCdList.MouseEnter
         If audioCD.chkIsCDDiskPlaying = True Or SoundPlayer.isFileOpen = True Then
-            PB_JBCdList.Image = Image.FromFile(PathImages & "Buttons\jukebox\Cd_Playing.gif")
+            PB_JBCdList.Image = Image.FromFile(ImageFile(PathImages & "Buttons\jukebox\Cd_Playing.gif"))
         Else
-            PB_JBCdList.Image = Image.FromFile(PathImages & "buttons\jukebox\CD_IN_over.jpg")
+            PB_JBCdList.Image = Image.FromFile(ImageFile(PathImages & "buttons\jukebox\CD_IN_over.jpg"))
         End If
 
     End Sub
 
     Private Sub PB_JBCdList_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBCdList.MouseLeave
         If audioCD.chkIsCDDiskPlaying = True Or SoundPlayer.isFileOpen = True Then
-            PB_JBCdList.Image = Image.FromFile(PathImages & "Buttons\jukebox\Cd_playing.gif")
+            PB_JBCdList.Image = Image.FromFile(ImageFile(PathImages & "Buttons\jukebox\Cd_playing.gif"))
         Else
-            PB_JBCdList.Image = Image.FromFile(PathImages & "buttons\jukebox\CD_In_out.jpg")
+            PB_JBCdList.Image = Image.FromFile(ImageFile(PathImages & "buttons\jukebox\CD_In_out.jpg"))
         End If
 
     End Sub
 
     Private Sub PB_JBCDLib_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBCDLib.MouseEnter
-        PB_JBCDLib.Image = Image.FromFile(PathImages & "buttons\jukebox\cdlib_over.jpg")
+        PB_JBCDLib.Image = Image.FromFile(ImageFile(PathImages & "buttons\jukebox\cdlib_over.jpg"))
     End Sub
 
     Private Sub PB_JBCDLib_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBCDLib.MouseLeave
-        PB_JBCDLib.Image = Image.FromFile(PathImages & "buttons\jukebox\cdlib_out.jpg")
+        PB_JBCDLib.Image = Image.FromFile(ImageFile(PathImages & "buttons\jukebox\cdlib_out.jpg"))
     End Sub
 
     Private Sub PB_JBCDLib_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBCDLib.Click

@@ -9,10 +9,10 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Private Sub PB_TrackPanel_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_TrackPanel.MouseEnter
-        PB_TrackPanel.Image = Image.FromFile(PathImages + "buttons\jukebox\tracks_panel_off.jpg")
+        PB_TrackPanel.Image = Image.FromFile(ImageFile(PathImages + "buttons\jukebox\tracks_panel_off.jpg"))
     End Sub
     Private Sub PB_TrackPanel_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_TrackPanel.MouseLeave
-        PB_TrackPanel.Image = Image.FromFile(PathImages + "buttons\jukebox\tracks_panel_on.jpg")
+        PB_TrackPanel.Image = Image.FromFile(ImageFile(PathImages + "buttons\jukebox\tracks_panel_on.jpg"))
     End Sub
     Private Sub ListView2_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ListView2.ColumnClick
         Dim IndxX As Integer
@@ -71,21 +71,21 @@ Partial Public Class Form1
             ' Drag direction is judged against the previous mouse event's X. Each move event
             ' changes volume by 1, clamped to 0..100, with a thud at either end.
             If GetCursorX < e.X Then
-                PB_JBVolume.Image = Image.FromFile(PathImages + "buttons\jukebox\volume_up_ani.gif")
+                PB_JBVolume.Image = Image.FromFile(ImageFile(PathImages + "buttons\jukebox\volume_up_ani.gif"))
                 MasterVolume += 1
                 If MasterVolume > 100 Then
                     MasterVolume = 100
-                    PB_JBVolume.Image = Image.FromFile(PathImages + "buttons\jukebox\volume_out.jpg")
+                    PB_JBVolume.Image = Image.FromFile(ImageFile(PathImages + "buttons\jukebox\volume_out.jpg"))
                     PlaySound(PathSound + "app\thud1.wav", 1)
                 End If
             ElseIf GetCursorX > e.X Then
                 MasterVolume -= 1
                 If MasterVolume < 0 Then
                     MasterVolume = 0
-                    PB_JBVolume.Image = Image.FromFile(PathImages + "buttons\jukebox\volume_out.jpg")
+                    PB_JBVolume.Image = Image.FromFile(ImageFile(PathImages + "buttons\jukebox\volume_out.jpg"))
                     PlaySound(PathSound + "app\thud1.wav", 1)
                 End If
-                PB_JBVolume.Image = Image.FromFile(PathImages + "buttons\jukebox\volume_down_ani.gif")
+                PB_JBVolume.Image = Image.FromFile(ImageFile(PathImages + "buttons\jukebox\volume_down_ani.gif"))
             End If
             ' Storing X makes the next move compare against this one rather than against the press
             ' point.
@@ -109,7 +109,7 @@ Partial Public Class Form1
 
     End Sub
     Private Sub PB_JBVolume_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_JBVolume.MouseLeave
-        PB_JBVolume.Image = Image.FromFile(PathImages + "buttons\jukebox\volume_out.jpg")
+        PB_JBVolume.Image = Image.FromFile(ImageFile(PathImages + "buttons\jukebox\volume_out.jpg"))
         LB_MasterVolume.Visible = False
     End Sub
     Private Sub PB_JBVolume_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_JBVolume.MouseEnter
@@ -152,7 +152,7 @@ Partial Public Class Form1
         End If
 
         SelectedTrackCount = ListView2.CheckedItems.Count
-        PB_JBCdList.Image = Image.FromFile(PathImages + "Buttons\jukebox\Cd_in_out.jpg")
+        PB_JBCdList.Image = Image.FromFile(ImageFile(PathImages + "Buttons\jukebox\Cd_in_out.jpg"))
         PlaySound(PathSound + "App\ding.wav", 1)
         JukeBoxEngine(False)
     End Sub
@@ -274,7 +274,7 @@ Partial Public Class Form1
 
 
         ShowHideTrackInfo(True)
-        PB_JBCdList.Image = Image.FromFile(PathImages + "Buttons\jukebox\Cd_playing.gif")
+        PB_JBCdList.Image = Image.FromFile(ImageFile(PathImages + "Buttons\jukebox\Cd_playing.gif"))
 
     End Sub
 
@@ -306,10 +306,10 @@ Partial Public Class Form1
     End Sub
 
     Private Sub PB_AddLibrary_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_AddLibrary.MouseEnter
-        PB_AddLibrary.Image = Image.FromFile(PathImages + "Buttons\JukeBox\Add_Lib_Over.jpg")
+        PB_AddLibrary.Image = Image.FromFile(ImageFile(PathImages + "Buttons\JukeBox\Add_Lib_Over.jpg"))
     End Sub
     Private Sub PB_AddLibrary_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_AddLibrary.MouseLeave
-        PB_AddLibrary.Image = Image.FromFile(PathImages + "Buttons\JukeBox\Add_Lib_Out.jpg")
+        PB_AddLibrary.Image = Image.FromFile(ImageFile(PathImages + "Buttons\JukeBox\Add_Lib_Out.jpg"))
     End Sub
 
     Private Sub LoadSetupParams()
@@ -390,7 +390,7 @@ Partial Public Class Form1
             ' This takes the last path segment: "...\SlideShowPhotos\Cats" reversed, cut at the
             ' first "\", and reversed back gives "Cats".
             FolderName = StrReverse(FolderName)
-            FolderName = Microsoft.VisualBasic.Left(FolderName, InStr(FolderName, "\") - 1)
+            FolderName = Microsoft.VisualBasic.Left(FolderName, InStr(FolderName, IO.Path.DirectorySeparatorChar) - 1)
             FolderName = StrReverse(FolderName)
             ' Both combo boxes receive the same names in the same order, so an index into one
             ' matches the other.
@@ -604,38 +604,38 @@ NextFile:
     End Sub
 
     Private Sub PB_NavigationButton_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_NavigationButton.MouseEnter
-        PB_NavigationButton.Image = Image.FromFile(PathImages + "JPG\onoff_over.jpg")
+        PB_NavigationButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\onoff_over.jpg"))
         PlaySound(PathSound + "App\glup.wav", 0)
     End Sub
 
     Private Sub PB_NavigationButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_NavigationButton.MouseLeave
-        PB_NavigationButton.Image = Image.FromFile(PathImages + "JPG\onoff_out.jpg")
+        PB_NavigationButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\onoff_out.jpg"))
         PlaySound(PathSound + "App\glup.wav", 1)
     End Sub
     Private Sub PB_NavOnOff_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_NavOnOff.MouseEnter
-        PB_NavOnOff.Image = Image.FromFile(PathImages + "JPG\OnOff_Over.jpg")
+        PB_NavOnOff.Image = Image.FromFile(ImageFile(PathImages + "JPG\OnOff_Over.jpg"))
         PlaySound(PathSound + "App\glup.wav", 1)
     End Sub
     Private Sub PB_NavOnOff_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_NavOnOff.MouseLeave
-        PB_NavOnOff.Image = Image.FromFile(PathImages + "JPG\OnOff_Out.jpg")
+        PB_NavOnOff.Image = Image.FromFile(ImageFile(PathImages + "JPG\OnOff_Out.jpg"))
         PlaySound(PathSound + "App\glup.wav", 1)
     End Sub
     Private Sub PB_AddButton_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_AddButton.MouseEnter
-        PB_AddButton.Image = Image.FromFile(PathImages + "JPG\Add_over.jpg")
+        PB_AddButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\Add_over.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
     End Sub
     Private Sub PB_AddButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_AddButton.MouseLeave
-        PB_AddButton.Image = Image.FromFile(PathImages + "JPG\Add_out.jpg")
+        PB_AddButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\Add_out.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
     End Sub
 
     Private Sub PB_DeleteButton_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_DeleteButton.MouseEnter
-        PB_DeleteButton.Image = Image.FromFile(PathImages + "JPG\Delete_over.jpg")
+        PB_DeleteButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\Delete_over.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
     End Sub
 
     Private Sub PB_DeleteButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_DeleteButton.MouseLeave
-        PB_DeleteButton.Image = Image.FromFile(PathImages + "JPG\Delete_out.jpg")
+        PB_DeleteButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\Delete_out.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
     End Sub
 

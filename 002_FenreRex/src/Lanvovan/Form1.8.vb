@@ -25,33 +25,33 @@ Partial Public Class Form1
     ''' the same tick.
     ''' </summary>
     Private Sub PB_ModifyButon_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_ModifyButon.MouseEnter
-        PB_ModifyButon.Image = Image.FromFile(PathImages + "JPG\Modify_over.jpg")
+        PB_ModifyButon.Image = Image.FromFile(ImageFile(PathImages + "JPG\Modify_over.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
     End Sub
 
     Private Sub PB_ModifyButon_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_ModifyButon.MouseLeave
-        PB_ModifyButon.Image = Image.FromFile(PathImages + "JPG\Modify_out.jpg")
+        PB_ModifyButon.Image = Image.FromFile(ImageFile(PathImages + "JPG\Modify_out.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
     End Sub
 
     Private Sub PB_PrintButton_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_PrintButton.MouseEnter
-        PB_PrintButton.Image = Image.FromFile(PathImages + "JPG\print_over.jpg")
+        PB_PrintButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\print_over.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
     End Sub
 
 
     Private Sub PB_PrintButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_PrintButton.MouseLeave
-        PB_PrintButton.Image = Image.FromFile(PathImages + "JPG\print_out.jpg")
+        PB_PrintButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\print_out.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
     End Sub
 
     Private Sub PB_PlayButton_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_PlayButton.MouseEnter
-        PB_PlayButton.Image = Image.FromFile(PathImages + "JPG\play_over.jpg")
+        PB_PlayButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\play_over.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
     End Sub
 
     Private Sub PB_PlayButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_PlayButton.MouseLeave
-        PB_PlayButton.Image = Image.FromFile(PathImages + "JPG\play_out.jpg")
+        PB_PlayButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\play_out.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
     End Sub
 
@@ -60,7 +60,7 @@ Partial Public Class Form1
         ' Label2_Click. Hovering must not replace them, so the swap is skipped.
         If LB_ShowLyric.Visible Then
         Else
-            PB_PreviousButton.Image = Image.FromFile(PathImages + "JPG\previous_over.jpg")
+            PB_PreviousButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\previous_over.jpg"))
             PlaySound(PathSound + "App\tick4.wav", 1)
         End If
     End Sub
@@ -68,7 +68,7 @@ Partial Public Class Form1
     Private Sub PB_PreviousButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_PreviousButton.MouseLeave
         If LB_ShowLyric.Visible Then
         Else
-            PB_PreviousButton.Image = Image.FromFile(PathImages + "JPG\previous_out.jpg")
+            PB_PreviousButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\previous_out.jpg"))
             PlaySound(PathSound + "App\tick4.wav", 1)
         End If
     End Sub
@@ -76,7 +76,7 @@ Partial Public Class Form1
     Private Sub PB_NextButton_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_NextButton.MouseEnter
         If LB_ShowLyric.Visible Then
         Else
-            PB_NextButton.Image = Image.FromFile(PathImages + "JPG\next_over.jpg")
+            PB_NextButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\next_over.jpg"))
             PlaySound(PathSound + "App\tick4.wav", 1)
         End If
     End Sub
@@ -84,18 +84,18 @@ Partial Public Class Form1
     Private Sub PB_NextButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_NextButton.MouseLeave
         If LB_ShowLyric.Visible Then
         Else
-            PB_NextButton.Image = Image.FromFile(PathImages + "JPG\next_out.jpg")
+            PB_NextButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\next_out.jpg"))
             PlaySound(PathSound + "App\tick4.wav", 1)
         End If
     End Sub
 
     Private Sub PB_SetupButton_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_SetupButton.MouseEnter
-        PB_SetupButton.Image = Image.FromFile(PathImages + "JPG\setup_over.jpg")
+        PB_SetupButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\setup_over.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
     End Sub
 
     Private Sub PB_SetupButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_SetupButton.MouseLeave
-        PB_SetupButton.Image = Image.FromFile(PathImages + "JPG\setup_out.jpg")
+        PB_SetupButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\setup_out.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
     End Sub
 
@@ -133,13 +133,13 @@ Partial Public Class Form1
     End Sub
 
     Private Sub PB_ExitButton_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_ExitButton.MouseEnter
-        PB_ExitButton.Image = Image.FromFile(PathImages + "JPG\exit_over.jpg")
+        PB_ExitButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\exit_over.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
 
     End Sub
 
     Private Sub PB_ExitButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_ExitButton.MouseLeave
-        PB_ExitButton.Image = Image.FromFile(PathImages + "JPG\exit_out.jpg")
+        PB_ExitButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\exit_out.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
     End Sub
 
@@ -208,12 +208,12 @@ Partial Public Class Form1
     End Sub
 
     Private Sub PB_IOOnOff_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_IOOnOff.MouseEnter
-        PB_IOOnOff.Image = Image.FromFile(PathImages + "JPG\Panel_Button_over.jpg")
+        PB_IOOnOff.Image = Image.FromFile(ImageFile(PathImages + "JPG\Panel_Button_over.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
     End Sub
 
     Private Sub PB_IOOnOff_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_IOOnOff.MouseLeave
-        PB_IOOnOff.Image = Image.FromFile(PathImages + "JPG\Panel_Button_out.jpg")
+        PB_IOOnOff.Image = Image.FromFile(ImageFile(PathImages + "JPG\Panel_Button_out.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
     End Sub
 
@@ -239,6 +239,8 @@ Partial Public Class Form1
         Return TruncatedStr
 
     End Function
+
+    Private k As Double
 
     Private Sub Timer_Delay_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer_Delay.Tick
         If Not CB_LyricsFloating.Checked Then Exit Sub
@@ -271,30 +273,30 @@ Partial Public Class Form1
         ' background image.
         Select Case GetPanel
             Case "Setup"
-                PB.Image = Image.FromFile(PathImages + "JPG\Panel_setup.jpg")
+                PB.Image = Image.FromFile(ImageFile(PathImages + "JPG\Panel_setup.jpg"))
                 Timer_Lyrics.Stop()
                 Timer_Delay.Stop()
                 Timer_Photo.Stop()
             Case "AddRecord"
-                PB.Image = Image.FromFile(PathImages + "JPG\Panel_add.jpg")
+                PB.Image = Image.FromFile(ImageFile(PathImages + "JPG\Panel_add.jpg"))
             Case "ModifyRecord"
-                PB.Image = Image.FromFile(PathImages + "JPG\Panel_modify_A.jpg")
+                PB.Image = Image.FromFile(ImageFile(PathImages + "JPG\Panel_modify_A.jpg"))
             Case "DeleteRecord"
-                PB.Image = Image.FromFile(PathImages + "JPG\Panel_delete.jpg")
+                PB.Image = Image.FromFile(ImageFile(PathImages + "JPG\Panel_delete.jpg"))
             Case "About"
-                PB.Image = Image.FromFile(PathImages + "JPG\Panel_about.jpg")
+                PB.Image = Image.FromFile(ImageFile(PathImages + "JPG\Panel_about.jpg"))
             Case "Alert"
-                PB.Image = Image.FromFile(PathImages + "JPG\Panel_watcher_alert2.jpg")
+                PB.Image = Image.FromFile(ImageFile(PathImages + "JPG\Panel_watcher_alert2.jpg"))
             Case "Transfer"
                 ' Transfer, Scanner and Sound hide Panel_Setup so their own panel replaces it.
                 Panel_Setup.Visible = False
-                PB.Image = Image.FromFile(PathImages + "JPG\Panel_Transfer.jpg")
+                PB.Image = Image.FromFile(ImageFile(PathImages + "JPG\Panel_Transfer.jpg"))
             Case "Scanner"
                 Panel_Setup.Visible = False
-                PB.Image = Image.FromFile(PathImages + "JPG\Panel_Scanner.jpg")
+                PB.Image = Image.FromFile(ImageFile(PathImages + "JPG\Panel_Scanner.jpg"))
             Case "Sound"
                 Panel_Setup.Visible = False
-                PB.Image = Image.FromFile(PathImages + "JPG\Panel_Sound.jpg")
+                PB.Image = Image.FromFile(ImageFile(PathImages + "JPG\Panel_Sound.jpg"))
         End Select
 
         PB.SizeMode = PictureBoxSizeMode.AutoSize
@@ -347,9 +349,9 @@ Partial Public Class Form1
             Panel_ZoomedLyric.Visible = True
             PB_PreviousButton.Enabled = True
             PB_PrintButton.Enabled = True
-            PB_PreviousButton.Image = Image.FromFile(PathImages + "JPG\Previous_ani.gif")
-            PB_NextButton.Image = Image.FromFile(PathImages + "JPG\next_ani.gif")
-            PB_PrintButton.Image = Image.FromFile(PathImages + "JPG\print_ani.gif")
+            PB_PreviousButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\Previous_ani.gif"))
+            PB_NextButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\next_ani.gif"))
+            PB_PrintButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\print_ani.gif"))
             PB_NextButton.Enabled = True
             LB_ShowLyric.Text = ShownLyric
             LB_ShowLyric.BringToFront()
@@ -364,9 +366,9 @@ Partial Public Class Form1
         Panel_ZoomedLyric.Visible = False
         PB_PreviousButton.Enabled = False
         PB_NextButton.Enabled = False
-        PB_PreviousButton.Image = Image.FromFile(PathImages + "JPG\Previous_out.jpg")
-        PB_NextButton.Image = Image.FromFile(PathImages + "JPG\next_out.jpg")
-        PB_PrintButton.Image = Image.FromFile(PathImages + "JPG\print_out.jpg")
+        PB_PreviousButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\Previous_out.jpg"))
+        PB_NextButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\next_out.jpg"))
+        PB_PrintButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\print_out.jpg"))
         PB_PrintButton.Enabled = False
         PlaySound(PathSound + "App\Spacebar.wav", 1)
 
@@ -525,7 +527,7 @@ Partial Public Class Form1
                 ' Reversing, cutting at the first backslash and reversing back keeps only the last
                 ' folder name. For "...\SlideShowPhotos\Beach" this gives "Beach".
                 str = StrReverse(str)
-                str = Strings.Left(str, InStr(str, "\") - 1)
+                str = Strings.Left(str, InStr(str, IO.Path.DirectorySeparatorChar) - 1)
                 str = StrReverse(str)
                 CMB_AnimationCategory.Items.Insert(i, str)
                 i += 1
@@ -592,54 +594,54 @@ Partial Public Class Form1
         ' While recording, paused or watching, the button keeps its active image, so hover does
         ' not swap it.
         If Recording Then Exit Sub
-        PB_RecordButton.Image = Image.FromFile(PathImages + "JPG\AddL_Record_over.jpg")
+        PB_RecordButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\AddL_Record_over.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
 
     End Sub
 
     Private Sub PB_RecordButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_RecordButton.MouseLeave
         If Recording Then Exit Sub
-        PB_RecordButton.Image = Image.FromFile(PathImages + "JPG\AddL_Record_out.jpg")
+        PB_RecordButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\AddL_Record_out.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
 
     End Sub
 
     Private Sub PB_StopButton_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_StopButton.MouseEnter
         If MyWatcher.EnableRaisingEvents Then Exit Sub
-        PB_StopButton.Image = Image.FromFile(PathImages + "JPG\AddL_stop_over.jpg")
+        PB_StopButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\AddL_stop_over.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
 
     End Sub
 
     Private Sub PB_StopButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_StopButton.MouseLeave
         If MyWatcher.EnableRaisingEvents Then Exit Sub
-        PB_StopButton.Image = Image.FromFile(PathImages + "JPG\AddL_stop_out.jpg")
+        PB_StopButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\AddL_stop_out.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
 
     End Sub
 
     Private Sub PB_PauseButton_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_PauseButton.MouseEnter
         If Paused Then Exit Sub
-        PB_PauseButton.Image = Image.FromFile(PathImages + "JPG\AddL_pause_over.jpg")
+        PB_PauseButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\AddL_pause_over.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
 
     End Sub
 
     Private Sub PB_PauseButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_PauseButton.MouseLeave
         If Paused Then Exit Sub
-        PB_PauseButton.Image = Image.FromFile(PathImages + "JPG\AddL_pause_out.jpg")
+        PB_PauseButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\AddL_pause_out.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
 
     End Sub
 
     Private Sub PB_AddRecordButton_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_AddRecordButton.MouseEnter
-        PB_AddRecordButton.Image = Image.FromFile(PathImages + "JPG\Add_add_over.jpg")
+        PB_AddRecordButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\Add_add_over.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
 
     End Sub
 
     Private Sub PB_AddRecordButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_AddRecordButton.MouseLeave
-        PB_AddRecordButton.Image = Image.FromFile(PathImages + "JPG\Add_add_out.jpg")
+        PB_AddRecordButton.Image = Image.FromFile(ImageFile(PathImages + "JPG\Add_add_out.jpg"))
         PlaySound(PathSound + "App\tick4.wav", 1)
 
     End Sub

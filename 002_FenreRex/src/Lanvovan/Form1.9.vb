@@ -23,7 +23,7 @@ Partial Public Class Form1
         End If
 
         Recording = True
-        PB_RecordButton.Image = Image.FromFile(PathImages & "JPG\addL_record_ani.gif")
+        PB_RecordButton.Image = Image.FromFile(ImageFile(PathImages & "JPG\addL_record_ani.gif"))
 
 
         VoiceFileName = TBX_LyricTitle.Text
@@ -76,9 +76,9 @@ Partial Public Class Form1
         Paused = False
         PB_RecordButton.Enabled = True
 
-        PB_RecordButton.Image = Image.FromFile(PathImages & "JPG\addL_record_out.jpg")
-        PB_PauseButton.Image = Image.FromFile(PathImages & "JPG\addL_pause_out.jpg")
-        PB_APlayButton.Image = Image.FromFile(PathImages & "JPG\addL_play_out.jpg")
+        PB_RecordButton.Image = Image.FromFile(ImageFile(PathImages & "JPG\addL_record_out.jpg"))
+        PB_PauseButton.Image = Image.FromFile(ImageFile(PathImages & "JPG\addL_pause_out.jpg"))
+        PB_APlayButton.Image = Image.FromFile(ImageFile(PathImages & "JPG\addL_play_out.jpg"))
 
         RS = Space(128)
 
@@ -109,8 +109,8 @@ Partial Public Class Form1
         ' Paused is set on both pause and resume; only Stop clears it.
         Paused = True
 
-        PB_RecordButton.Image = Image.FromFile(PathImages & "JPG\addL_record_out.jpg")
-        PB_PauseButton.Image = Image.FromFile(PathImages & "JPG\addL_pause_ani.gif")
+        PB_RecordButton.Image = Image.FromFile(ImageFile(PathImages & "JPG\addL_record_out.jpg"))
+        PB_PauseButton.Image = Image.FromFile(ImageFile(PathImages & "JPG\addL_pause_ani.gif"))
         RS = Space(128)
         ' The record button's Enabled state doubles as the pause state. Enabled means recording,
         ' so this pauses and disables it. Disabled means paused, so this resumes and enables it.
@@ -271,7 +271,7 @@ Partial Public Class Form1
     End Sub
     Private Sub PB_APlayButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_APlayButton.Click
 
-        PB_APlayButton.Image = Image.FromFile(PathImages & "JPG\addl_play_ani.gif")
+        PB_APlayButton.Image = Image.FromFile(ImageFile(PathImages & "JPG\addl_play_ani.gif"))
         Playing = True
         Dim S1 As String = PathSound & "My-Sounds\" & TBX_LyricTitle.Text & ".wav"
         If System.IO.File.Exists(S1) Then
@@ -282,13 +282,13 @@ Partial Public Class Form1
     End Sub
     Private Sub PB_APlayButton_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_APlayButton.MouseEnter
         If Playing = True Then Exit Sub
-        PB_APlayButton.Image = Image.FromFile(PathImages & "JPG\addL_Play_over.jpg")
+        PB_APlayButton.Image = Image.FromFile(ImageFile(PathImages & "JPG\addL_Play_over.jpg"))
         Dim S1 As String = PathSound & "App\tick4.wav"
         PlaySound(S1, 1)
     End Sub
     Private Sub PB_APlayButton_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_APlayButton.MouseLeave
         If Playing = True Then Exit Sub
-        PB_APlayButton.Image = Image.FromFile(PathImages & "JPG\addL_Play_out.jpg")
+        PB_APlayButton.Image = Image.FromFile(ImageFile(PathImages & "JPG\addL_Play_out.jpg"))
         Dim S1 As String = PathSound & "App\tick4.wav"
         PlaySound(S1, 1)
 
@@ -334,12 +334,12 @@ Partial Public Class Form1
     End Sub
 
     Private Sub PB_AboutButton_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_AboutButton.MouseEnter
-        PB_AboutButton.Image = Image.FromFile(PathImages & "JPG\AddL_About_over.jpg")
+        PB_AboutButton.Image = Image.FromFile(ImageFile(PathImages & "JPG\AddL_About_over.jpg"))
         Dim S1 As String = PathSound & "App\tick4.wav"
         PlaySound(S1, 1)
     End Sub
     Private Sub PB_AboutButton_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_AboutButton.MouseLeave
-        PB_AboutButton.Image = Image.FromFile(PathImages & "JPG\AddL_About_out.jpg")
+        PB_AboutButton.Image = Image.FromFile(ImageFile(PathImages & "JPG\AddL_About_out.jpg"))
         Dim S1 As String = PathSound & "App\tick4.wav"
         PlaySound(S1, 1)
 
@@ -575,7 +575,7 @@ Partial Public Class Form1
             Exit Sub
         End If
 
-        PB_ExitButton.Image = Image.FromFile(PathImages & "JPG\Watcher_ani.gif")
+        PB_ExitButton.Image = Image.FromFile(ImageFile(PathImages & "JPG\Watcher_ani.gif"))
 
         'Assigning a new watcher events
         MyWatcher.Path = BT_OSPath.Text
@@ -787,10 +787,10 @@ Partial Public Class Form1
         ' not restart the timer.
         If CB_Watcher.Checked Then
             MyWatcher.EnableRaisingEvents = True
-            PB_ExitButton.Image = Image.FromFile(PathImages & "JPG\Watcher_ani.gif")
+            PB_ExitButton.Image = Image.FromFile(ImageFile(PathImages & "JPG\Watcher_ani.gif"))
         Else
             MyWatcher.EnableRaisingEvents = False
-            PB_ExitButton.Image = Image.FromFile(PathImages & "JPG\exit_out.jpg")
+            PB_ExitButton.Image = Image.FromFile(ImageFile(PathImages & "JPG\exit_out.jpg"))
             Timer_Watcher.Enabled = False
             Timer_Watcher.Stop()
         End If

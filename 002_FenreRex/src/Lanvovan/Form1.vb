@@ -19,7 +19,7 @@ Partial Public Class Form1
     ''' here. Assigning a new instance moves the handlers to it, and assigning Nothing detaches
     ''' them.
     ''' </summary>
-    Dim WithEvents pdoc As PrintDocument
+    Dim WithEvents pdoc As New PrintDocument
     ''' <summary>
     ''' GraphicsPath holds an unmanaged GDI+ handle and implements IDisposable. When the instance is
     ''' replaced, the old handle is released only by Dispose or by the finalizer.
@@ -29,11 +29,11 @@ Partial Public Class Form1
     ''' Public and WithEvents, so any code that reassigns this field also changes which instance
     ''' this form's Handles clauses listen to.
     ''' </summary>
-    Public WithEvents SoundPlayer As SoundPlayer
+    Public WithEvents SoundPlayer As New SoundPlayer
     ''' <summary>
     ''' Not WithEvents, so events from this object can only reach the form through AddHandler.
     ''' </summary>
-    Dim audioCD As csAudioCDLibraryPro.csAudioCDLibraryPro
+    Dim audioCD As New csAudioCDLibraryPro.csAudioCDLibraryPro
     Dim Mvol As volume
     ''' <summary>
     ''' Declared without WithEvents, so no Handles clause can bind to it and its events must be
@@ -41,7 +41,7 @@ Partial Public Class Form1
     ''' SynchronizingObject is set, so a handler that updates controls such as the alert labels must
     ''' marshal through Invoke.
     ''' </summary>
-    Private MyWatcher As FileSystemWatcher
+    Private MyWatcher As New FileSystemWatcher
     ''' <summary>
     ''' Boolean fields start as False, so both flags are off until code sets them.
     ''' </summary>

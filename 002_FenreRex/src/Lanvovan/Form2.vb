@@ -145,7 +145,7 @@ Public Class Form2
                 ActivationCode = reader.GetValue(15)
                 ' A code starting with Chr(228) is already activated, so the Activate button stays
                 ' hidden.
-                If Left(ActivationCode, 1) <> Chr(228) Then
+                If Strings.Left(ActivationCode, 1) <> Chr(228) Then
                     Button2.Visible = True
                 Else
                     Button2.Visible = False
@@ -194,7 +194,7 @@ Public Class Form2
         If CurDate.Day - ISO_startdate.Day > 30 Or rday <= 0 Then
 
             ' Form3 is shown only for copies not yet activated.
-            If Left(ActivationCode, 1) <> Chr(228) Then
+            If Strings.Left(ActivationCode, 1) <> Chr(228) Then
                 Dim f3 As New Form3
                 Me.Hide()
                 Dim MyDlgAct As DialogResult = f3.ShowDialog
@@ -209,7 +209,7 @@ Public Class Form2
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        If Left(ActivationCode, 1) = Chr(228) Then Exit Sub
+        If Strings.Left(ActivationCode, 1) = Chr(228) Then Exit Sub
         DirectActivate = True
 
         Dim f3 As New Form3

@@ -143,7 +143,7 @@ Module Module1
             ' The main window is given a fixed 940 x 688 size before it is shown.
             frm.Size = New Size(940, 688)
             ' Image.FromFile throws if the background file is missing from the images folder.
-            frm.BackgroundImage = Image.FromFile(Application.StartupPath & "\images\background.jpg")
+            frm.BackgroundImage = Image.FromFile(ImageFile(Application.StartupPath & "\images\background.jpg"))
             frm.ShowDialog()
         Else
             End
@@ -252,7 +252,7 @@ Module Module1
 
 
         For i = 1 To MaxItems
-            CheckOK = System.IO.Directory.Exists(sDirectories(i))
+            CheckOK = System.IO.Directory.Exists(System.IO.Path.GetFullPath(sDirectories(i)))
         Next
         Return CheckOK
     End Function
@@ -263,6 +263,12 @@ Module Module1
     End Function
     Function CheckHelp() As Boolean
         Return System.IO.File.Exists(Application.StartupPath & "\Database\help.htm")
+    End Function
+    ''' <summary>
+    ''' The paths are written with "\". GDI+ (Image.FromFile) takes only this platform's separator.
+    ''' </summary>
+    Function ImageFile(ByVal FileName As String) As String
+        Return FileName.Replace("\"c, System.IO.Path.DirectorySeparatorChar)
     End Function
     Function CheckFile(ByVal GetFileName As String) As Boolean
         Return System.IO.File.Exists(Application.StartupPath & "\" & GetFileName)

@@ -26,7 +26,7 @@ Public Class setscreen
     ''' </summary>
     Public Const ENUM_CURRENT_SETTINGS As Integer = -1
     Public Const ENUM_REGISTRY_SETTINGS As Integer = -2
-    Public Declare Function EnumDisplaySettings Lib "user32.dll" Alias "EnumDisplaySettingsA" (ByVal lpszDeviceName As String, ByVal iModeNum As Integer, ByRef lpDevMode As DEVMODE1) As Integer
+    Public Declare Function EnumDisplaySettings Lib "user32.dll" Alias "EnumDisplaySettingsA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpszDeviceName As String, ByVal iModeNum As Integer, ByRef lpDevMode As DEVMODE1) As Integer
     Public Declare Function ChangeDisplaySettings Lib "user32.dll" Alias "ChangeDisplaySettingsA" (ByRef lpDevMode As DEVMODE1, ByVal dwFlags As Integer) As Integer
 
 End Class

@@ -10,9 +10,11 @@ projects=(
   002_FenreRex/src/App.vbproj
   002_FenreRex/src/FenreRex.csproj
   001_ZENTEVELLibrary/tests/ZENTEVELLibrary.Tests.vbproj
+  002_FenreRex/tests/App.Tests/App.Tests.vbproj
 )
 tests=(
   001_ZENTEVELLibrary/tests/bin/Debug/net48/ZENTEVELLibrary.Tests.dll
+  002_FenreRex/tests/App.Tests/bin/Debug/net48/App.Tests.dll
 )
 for p in "${projects[@]}"; do
   dotnet build -nologo -v q "$p"

@@ -528,7 +528,7 @@ NextFile:
 
         Dim FileSources As String = "bmp,jpg,gif,tif,png,wmf,ico"
 
-        OrigImg = New Bitmap(MyFiles(PhotoCnt))
+        OrigImg = New Bitmap(ImageFile(MyFiles(PhotoCnt)))
         If InStr(FileSources, Microsoft.VisualBasic.Right(MyFiles(PhotoCnt), 3).ToLower) <> 0 Then
             ReSizeW = OrigImg.Width
             ReSizeH = OrigImg.Height

@@ -439,6 +439,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub PB_AddButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_AddButton.Click
+        DeleteModify = False
         TBX_Lyric.Text = Nothing
         TBX_LyricTitle.Text = Nothing
         CMB_PoetName.Text = "Enter a name or select"

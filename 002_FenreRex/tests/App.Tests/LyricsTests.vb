@@ -1,0 +1,102 @@
+' The tests share the Player's module state (ConnStr, RecNum...), so they run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Class LyricsTests
+
+    Private Shared Sub PickPoet(ByVal player As PlayerForm, ByVal poet As String)
+        player.Form.CB_SelectPoet.SelectedIndex = -1
+        player.Form.CB_SelectPoet.SelectedItem = poet
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Sub DoubleClickTitle(ByVal player As PlayerForm, ByVal title As String)
+        player.Form.LB_LyricTitles.SelectedItem = title
+        player.Run("LB_LyricTitles_DoubleClick")
+    End Sub
+
+    Private Shared Sub EnterLyric(ByVal player As PlayerForm, ByVal title As String, ByVal lyric As String, ByVal poet As String)
+        player.Form.TBX_LyricTitle.Text = title
+        player.Form.TBX_Lyric.Text = lyric
+        player.Form.CMB_PoetName.Text = poet
+        player.Run("PB_AddRecordButton_Click")
+    End Sub
+
+    <Fact>
+    Public Sub AddModifyDelete_GoThroughTheDataFile_AndAddAfterModifyInserts()
+        Using data As New PlayerData, player As New PlayerForm
+            player.Run("PB_AddButton_Click")
+            EnterLyric(player, "Night Train", "rails hum", "Ida Rune")
+            Assert.Equal("rails hum", data.Scalar("SELECT Lyric FROM Lyrics WHERE Title='Night Train' AND PoetName='Ida Rune'"))
+
+            ' Modify: close the panel (the poet list is read again), pick the poet, double-click
+            ' the title, change the lyric, save.
+            player.Run("PB_IOOnOff_Click")
+            player.Run("PB_ModifyButon_Click")
+            PickPoet(player, "Ida Rune")
+            Assert.Equal(New Object() {"Night Train"}, player.Form.LB_LyricTitles.Items.Cast(Of Object).ToArray())
+            DoubleClickTitle(player, "Night Train")
+            Assert.Equal("rails hum", player.Form.TBX_Lyric.Text)
+            player.Form.TBX_Lyric.Text = "rails hum low"
+            player.Run("PB_AddRecordButton_Click")
+            Assert.Equal("rails hum low", data.Scalar("SELECT Lyric FROM Lyrics WHERE Title='Night Train'"))
+
+            ' Add after a modify makes a new row rather than updating the modified one.
+            player.Run("PB_AddButton_Click")
+            EnterLyric(player, "Day Train", "wheels", "Ida Rune")
+            Assert.Equal(2L, data.Scalar("SELECT COUNT(*) FROM Lyrics WHERE PoetName='Ida Rune'"))
+            Assert.Equal("rails hum low", data.Scalar("SELECT Lyric FROM Lyrics WHERE Title='Night Train'"))
+
+            ' Delete: double-click a title in delete mode.
+            player.Run("PB_IOOnOff_Click")
+            player.Run("PB_DeleteButton_Click")
+            PickPoet(player, "Ida Rune")
+            DoubleClickTitle(player, "Night Train")
+            Assert.Equal(0L, data.Scalar("SELECT COUNT(*) FROM Lyrics WHERE Title='Night Train'"))
+            Assert.Equal(New Object() {"Day Train"}, player.Form.LB_LyricTitles.Items.Cast(Of Object).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PoetList_HoldsEachPoetOnce_AndTitlesFollowThePoet()
+        Using data As New PlayerData, player As New PlayerForm
+            Assert.Equal(New Object() {"Ada Merrow", "Tomas Weller"}, player.Form.CB_SelectPoet.Items.Cast(Of Object).ToArray())
+            PickPoet(player, "Tomas Weller")
+            Assert.Equal(New Object() {"Orchard Road", "Winter Letter"}, player.Form.LB_LyricTitles.Items.Cast(Of Object).ToArray())
+        End Using
+    End Sub
+
+    ' Each tick shows the next record and wraps after the last.
+    <Fact>
+    Public Sub LyricsRotation_ShowsTheNextLyricAndWraps()
+        Using data As New PlayerData, player As New PlayerForm
+            RecNum = 3
+            player.Run("Timer_Lyrics_Tick")
+            Assert.StartsWith("Winter Letter", player.Form.Label2.Text)
+            Assert.EndsWith("Tomas Weller", player.Form.Label2.Text)
+            player.Run("Timer_Lyrics_Tick")
+            Assert.StartsWith("Morning Harbour", player.Form.Label2.Text)
+            Assert.Equal(1, RecNum)
+        End Using
+    End Sub
+
+    ' Closing the setup panel saves the Setup row; a new window loads it.
+    <Fact>
+    Public Sub Setup_SavedOnClose_IsInForceInTheNextWindow()
+        Using data As New PlayerData
+            Using player As New PlayerForm
+                player.Run("PB_SetupButton_Click")
+                player.Form.NUD_PhotoDisplayTime.Value = 7
+                player.Form.CB_LyricsFloating.Checked = True
+                player.Form.CB_PlayRecordedVoice.Checked = True
+                player.Run("PB_IOOnOff_Click")
+            End Using
+            Assert.Equal(7L, data.Scalar("SELECT PhotoDisplayTime FROM Setup"))
+            Using player As New PlayerForm
+                Assert.Equal(7D, player.Form.NUD_PhotoDisplayTime.Value)
+                Assert.Equal(7000, player.Form.Timer_Photo.Interval)
+                Assert.True(player.Form.CB_LyricsFloating.Checked)
+                Assert.True(player.Form.CB_PlayRecordedVoice.Checked)
+            End Using
+        End Using
+    End Sub
+End Class

@@ -79,6 +79,36 @@ Public Class LyricsTests
         End Using
     End Sub
 
+    ' Clicking the lyric opens the zoomed view; printing renders it through the PrintPage handler
+    ' (here into a preview, the printer being the machine's PDF printer).
+    <Fact>
+    Public Sub ZoomedLyric_PrintsItsText()
+        Using data As New PlayerData, player As New PlayerForm
+            RecNum = 0
+            player.Run("Timer_Lyrics_Tick")
+            player.Run("Label2_Click")
+            Assert.True(player.Form.PB_PrintButton.Enabled)
+            Assert.StartsWith("Morning Harbour", player.Form.LB_ShowLyric.Text)
+
+            Dim pdoc = CType(GetType(Form1).GetProperty("pdoc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(player.Form), Drawing.Printing.PrintDocument)
+            Dim preview As New Drawing.Printing.PreviewPrintController
+            pdoc.PrintController = preview
+            pdoc.Print()
+            Dim page As Drawing.Image = preview.GetPreviewPageInfo()(0).Image
+            Using bmp As New Drawing.Bitmap(400, 500), g = Drawing.Graphics.FromImage(bmp)
+                g.Clear(Drawing.Color.White)
+                g.DrawImage(page, 0, 0, 400, 500)
+                Dim inked As Integer = 0
+                For y As Integer = 0 To 499 Step 2
+                    For x As Integer = 0 To 399 Step 2
+                        If bmp.GetPixel(x, y).GetBrightness() < 0.5 Then inked += 1
+                    Next
+                Next
+                Assert.True(inked > 20)
+            End Using
+        End Using
+    End Sub
+
     ' Closing the setup panel saves the Setup row; a new window loads it.
     <Fact>
     Public Sub Setup_SavedOnClose_IsInForceInTheNextWindow()

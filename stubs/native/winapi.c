@@ -237,11 +237,15 @@ static void local_path(const char *from, size_t len, char *out, size_t size)
     out[len] = 0;
 }
 
+/* Writes the reply and its NUL, no more: the caller's buffer may be shorter than it says. */
 static void reply(char *ret, int retlen, const char *text)
 {
     if (ret && retlen > 0) {
-        strncpy(ret, text, retlen - 1);
-        ret[retlen - 1] = 0;
+        size_t n = strlen(text);
+        if (n > (size_t)retlen - 1)
+            n = retlen - 1;
+        memcpy(ret, text, n);
+        ret[n] = 0;
     }
 }
 

@@ -425,10 +425,10 @@ Partial Public Class Form1
     Private Sub BT_SoundTransfer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_SoundTransfer.Click
         PB_SoundTransfer.Maximum = LB_Sounds.SelectedItems.Count
         PB_SoundTransfer.Visible = True
-        PB_SoundTransfer.Enabled = False
+        BT_SoundTransfer.Enabled = False
         TransferSoundFiles()
         PB_SoundTransfer.Visible = False
-        BT_Transfer.Enabled = True
+        BT_SoundTransfer.Enabled = True
     End Sub
 
     Private Sub TransferSoundFiles()

@@ -251,7 +251,9 @@ Partial Public Class Form1
         If SndPlaying = True Then
             SoundPlayer.CloseFile()
             SndPlaying = False
-            JB_PlayingIndex += 1
+            ' Unless Stop was pressed: the next track, by the play mode, once the player's own timer
+            ' tick has finished.
+            If Not JB_Stopped Then BeginInvoke(New MethodInvoker(Sub() JukeBoxEngine(False)))
         End If
 
     End Sub

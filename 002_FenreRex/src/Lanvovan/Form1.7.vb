@@ -20,13 +20,13 @@ Partial Public Class Form1
 
         IndxX = 0
 
-        ' Clicking the column 3 header offers a reset instead of sorting. Only "Yes" returns
+        ' Clicking the header of column 2 (played) offers a reset instead of sorting. Only "Yes" returns
         ' early; "No" falls through and sorts by that column.
-        If e.Column = 3 Then
+        If e.Column = 2 Then
             ans = MsgBox("Do you want to reset played songs?", MsgBoxStyle.YesNo + MsgBoxStyle.Question)
             If ans = DialogResult.Yes Then
                 For IndxX = 0 To ListView2.Items.Count - 1
-                    ListView2.Items(IndxX).SubItems(3).Text = "no"
+                    ListView2.Items(IndxX).SubItems(2).Text = "no"
                 Next
 
                 PlaySound(PathSound + "App\tape.wav", 1)
@@ -145,10 +145,10 @@ Partial Public Class Form1
         ' SelectedTrackCount still holds the count from before this track started. Only a track
         ' played with no rows checked is marked "yes" and unchecked here.
         If SelectedTrackCount <= 0 Then
-            ListView2.Items(JB_PlayingIndex).UseItemStyleForSubItems = False
-            ListView2.Items(JB_PlayingIndex).SubItems(2).ForeColor = Color.Red
-            ListView2.Items(JB_PlayingIndex).SubItems(2).Text = "yes"
-            ListView2.Items(JB_PlayingIndex).Checked = False
+            ListView2.Items(JB_PlayingIndex - 1).UseItemStyleForSubItems = False
+            ListView2.Items(JB_PlayingIndex - 1).SubItems(2).ForeColor = Color.Red
+            ListView2.Items(JB_PlayingIndex - 1).SubItems(2).Text = "yes"
+            ListView2.Items(JB_PlayingIndex - 1).Checked = False
         End If
 
         SelectedTrackCount = ListView2.CheckedItems.Count
@@ -239,7 +239,7 @@ Partial Public Class Form1
 
             audioCD.tracksSetTrackWithPlay = JB_PlayingIndex
 
-            If InStr(audioCD.tracksCurrentTrackLengthInMSF.ToString, "") = 0 Then
+            If audioCD.tracksCurrentTrackLengthInMSF.ToString <> "" Then
                 ' Reads fixed positions of an "mm:ss:ff" string, so the format must stay two
                 ' digits per field: "03:25:40" gives 180000 + 25000 + 40 = 205040 ms.
                 MinuteX = CLng(Microsoft.VisualBasic.Left(audioCD.tracksCurrentTrackLengthInMSF.ToString, 2)) * 60 * 1000
@@ -265,7 +265,10 @@ Partial Public Class Form1
             SoundPlayer.Filename = PathSound + "Music\" + TrackName
             SoundPlayer.AliasName = "mysound1"
             SoundPlayer.OpenFile()
+            ' PlayFile stops the file first; that stop is not the end of a track.
+            SndPlaying = False
             SoundPlayer.PlayFile()
+            SndPlaying = True
         Else
             If SetPlayingFrom = True Then
                 audioCD.cmdPlayCD()

@@ -544,7 +544,7 @@ Partial Public Class Form1
             End If
 
 
-            If AutoRename = True Then
+            If CB_AutoRename.Checked = True Then
                 If GetAlbumeName <> "" Then
                     NewName = GetAlbumeName & NewFilePrefix
                 Else
@@ -579,8 +579,12 @@ Partial Public Class Form1
 
         'Assigning a new watcher events
         MyWatcher.Path = BT_OSPath.Text
+        ' The alerts are counted and stored on the form's thread, one at a time.
+        MyWatcher.SynchronizingObject = Me
 
-        MyWatcher.Filter = WatcherFilter
+        ' FileSystemWatcher takes one pattern: the chosen types (WatcherFilter, "*.exe|*.txt|") are
+        ' matched in ShowAlert.
+        MyWatcher.Filter = "*.*"
         MyWatcher.IncludeSubdirectories = False
         ' Size and LastWrite changes both raise Changed, so one save can produce more than one
         ' alert.
@@ -645,6 +649,7 @@ Partial Public Class Form1
     Public Sub ShowAlert(ByVal CCT As String, ByVal GetFPath As String)
         Dim WatcherTime As String = Hour(Date.Now).ToString & ":" & Minute(Date.Now).ToString & ":" & Second(Date.Now).ToString
         Dim TimeCountAlert As String = ""
+        If Not (WatcherFilter & "").Split("|"c).Any(Function(p) p <> "" AndAlso LCase(GetFPath) Like p) Then Exit Sub
 
         WatcherEventCounter += 1
 

@@ -37,9 +37,8 @@ Partial Public Class Form1
     Dim Mvol As volume
     ''' <summary>
     ''' Declared without WithEvents, so no Handles clause can bind to it and its events must be
-    ''' wired with AddHandler. FileSystemWatcher raises its events on thread-pool threads unless
-    ''' SynchronizingObject is set, so a handler that updates controls such as the alert labels must
-    ''' marshal through Invoke.
+    ''' wired with AddHandler. Watcher sets SynchronizingObject to the form, so the handlers run on
+    ''' the form's thread.
     ''' </summary>
     Private MyWatcher As New FileSystemWatcher
     ''' <summary>

@@ -1,0 +1,187 @@
+' The slide show and music transfers, the jukebox, the CD, the voice recorder and the watcher,
+' through Form1's own handlers. The test folder is the Player's folder (Application.StartupPath).
+Public Class MediaTests
+
+    Private Shared ReadOnly Here As String = Path.GetDirectoryName(GetType(MediaTests).Assembly.Location)
+
+    Private Shared Sub WriteWav(ByVal file As String, ByVal milliseconds As Integer)
+        Dim rate As Integer = 8000
+        Dim data As Integer = rate * milliseconds \ 1000
+        Using w As New BinaryWriter(IO.File.Create(file))
+            w.Write("RIFF".ToCharArray()) : w.Write(36 + data) : w.Write("WAVEfmt ".ToCharArray())
+            w.Write(16) : w.Write(CShort(1)) : w.Write(CShort(1)) : w.Write(rate) : w.Write(rate) : w.Write(CShort(1)) : w.Write(CShort(8))
+            w.Write("data".ToCharArray()) : w.Write(data) : w.Write(Enumerable.Repeat(CByte(128), data).ToArray())
+        End Using
+    End Sub
+
+    Private Shared Function NewFolder() As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "zm-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+
+    ' The jukebox panel shown, library source, normal play mode; its messages are answered.
+    Private Shared Function OpenJukebox() As PlayerForm
+        SetPlayingFrom = False
+        JB_PlayMode = 0
+        Dim player As New PlayerForm
+        player.Answer(DialogResult.OK)
+        player.Form.Panel_JukeBox.Visible = True
+        Return player
+    End Function
+
+    <Fact>
+    Public Sub Transfers_CopyPhotosIntoANewCategory_AndSoundsIntoTheMusicLibrary()
+        Dim source As String = NewFolder()
+        Dim category As String = "Trip" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim music As String = Path.Combine(Here, "Sounds", "Music")
+        Try
+            For Each name As String In New String() {"a.jpg", "b.jpg"}
+                Using picture As New Drawing.Bitmap(4, 4)
+                    picture.Save(Path.Combine(source, name), Drawing.Imaging.ImageFormat.Jpeg)
+                End Using
+            Next
+            WriteWav(Path.Combine(source, "tune.wav"), 100)
+            Using data As New PlayerData, player As New PlayerForm
+                Dim f As Form1 = player.Form
+                player.Run("Button1_Click")
+                f.TBX_Directory.Text = source
+                f.LB_Files.Items.AddRange(New Object() {"a.jpg", "b.jpg"})
+                player.Run("BT_SelectAll_Click")
+                f.TBX_CreateCategory.Text = category
+                player.Answer(DialogResult.Yes)
+                player.Run("BT_Transfer_Click")
+                Assert.Equal(2, player.Answered)
+                Assert.Equal(New String() {"a.jpg", "b.jpg"}, Directory.GetFiles(Path.Combine(Here, "images", "SlideShowPhotos", category)).Select(Function(x) Path.GetFileName(x)).OrderBy(Function(x) x).ToArray())
+
+                player.Run("Button2_Click1")
+                f.TBX_SoundDirectory.Text = source
+                f.LB_Sounds.Items.Add("tune.wav")
+                player.Run("BT_SoundsSelectAll_Click")
+                player.Run("BT_SoundTransfer_Click")
+                Assert.True(IO.File.Exists(Path.Combine(music, "tune.wav")))
+                Assert.True(f.BT_SoundTransfer.Enabled)
+            End Using
+        Finally
+            Directory.Delete(source, True)
+            If Directory.Exists(Path.Combine(Here, "images", "SlideShowPhotos", category)) Then Directory.Delete(Path.Combine(Here, "images", "SlideShowPhotos", category), True)
+            If IO.File.Exists(Path.Combine(music, "tune.wav")) Then IO.File.Delete(Path.Combine(music, "tune.wav"))
+        End Try
+    End Sub
+
+    ' Sequential play: the end of a track starts the next; after the last the jukebox stops and
+    ' the played marks are reset. Clicking the played column offers the reset.
+    <Fact>
+    Public Sub Jukebox_PlaysTheLibraryInOrder_AndResetsThePlayedColumn()
+        Dim music As String = Path.Combine(Here, "Sounds", "Music")
+        Dim first As String = Path.Combine(music, "01 first.wav"), second As String = Path.Combine(music, "02 second.wav")
+        Try
+            WriteWav(first, 300)
+            WriteWav(second, 300)
+            Using data As New PlayerData, player As PlayerForm = OpenJukebox()
+                Dim f As Form1 = player.Form
+                player.Wait(100)
+                Assert.Equal(2, f.ListView2.Items.Count)
+                player.Run("PB_JBPlay_Click")
+                Assert.Equal("01 first.wav", TrackName)
+                player.Wait(700)
+                Assert.Equal("02 second.wav", TrackName)
+                player.Wait(700)
+                Assert.True(JB_Stopped)
+
+                f.ListView2.Items(0).SubItems(2).Text = "yes"
+                player.Answer(DialogResult.Yes)
+                GetType(Form1).GetMethod("ListView2_ColumnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, New Object() {f.ListView2, New ColumnClickEventArgs(2)})
+                Assert.Equal("no", f.ListView2.Items(0).SubItems(2).Text)
+            End Using
+        Finally
+            IO.File.Delete(first)
+            IO.File.Delete(second)
+        End Try
+    End Sub
+
+    ' A CD track's end is timed from its length, and the track that ended is marked played.
+    <Fact>
+    Public Sub CdTrack_ArmsTheEndTimer_AndMarksThePlayedTrack()
+        Dim cd As String = NewFolder()
+        Dim previous As String = Environment.CurrentDirectory
+        Try
+            WriteWav(Path.Combine(cd, "Track01.wav"), 2000)
+            WriteWav(Path.Combine(cd, "Track02.wav"), 2000)
+            Environment.CurrentDirectory = cd
+            Environment.SetEnvironmentVariable("WINAPI_CDROM", cd)
+            Using data As New PlayerData, player As PlayerForm = OpenJukebox()
+                Dim f As Form1 = player.Form
+                player.Run("PB_JBCDLib_Click")
+                Assert.True(SetPlayingFrom)
+                Assert.Equal(2, f.ListView2.Items.Count)
+                player.Run("PB_JBPlay_Click")
+                Assert.True(f.Timer_CDS.Enabled)
+                Assert.InRange(f.Timer_CDS.Interval, 1900, 2100)
+                f.Timer_CDS.Stop()
+                player.Run("Timer_CDS_Tick")
+                Assert.Equal("yes", f.ListView2.Items(0).SubItems(2).Text)
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("WINAPI_CDROM", Nothing)
+            Environment.CurrentDirectory = previous
+            Directory.Delete(cd, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub VoiceRecorder_SavesAWavNamedAfterTheLyric()
+        Dim saved As String = Path.Combine(Here, "Sounds", "My-Sounds", "Recorded Lyric.wav")
+        Try
+            Using data As New PlayerData, player As New PlayerForm
+                Dim f As Form1 = player.Form
+                f.TBX_LyricTitle.Text = "Recorded Lyric"
+                player.Run("PB_RecordButton_Click")
+                player.Wait(300)
+                player.Run("PB_StopButton_Click")
+                Assert.True(f.PB_APlayButton.Enabled)
+            End Using
+            Dim bytes As Byte() = IO.File.ReadAllBytes(saved)
+            Assert.Equal("RIFF", Text.Encoding.ASCII.GetString(bytes, 0, 4))
+            Assert.True(BitConverter.ToInt32(bytes, 40) > 0)
+        Finally
+            If IO.File.Exists(saved) Then IO.File.Delete(saved)
+        End Try
+    End Sub
+
+    ' The watcher reports a file of a chosen type created in the watched folder, not one of
+    ' another type, and the alerts button shows it.
+    <Fact>
+    Public Sub Watcher_AlertsOnAWatchedFileType()
+        Dim watched As String = NewFolder()
+        Try
+            Using data As New PlayerData, player As New PlayerForm
+                Dim f As Form1 = player.Form
+                WatcherEventCounter = 0
+                f.BT_OSPath.Text = watched
+                f.CB_FT_All.Checked = False
+                For Each box As CheckBox In New CheckBox() {f.CB_FT_exe, f.CB_FT_vba, f.CB_FT_dll, f.CB_FT_ocx, f.CB_FT_com}
+                    box.Checked = False
+                Next
+                f.CB_FT_txt.Checked = True
+                f.CB_Watcher.Checked = True
+                f.Watcher()
+                IO.File.WriteAllText(Path.Combine(watched, "skip.exe"), "x")
+                IO.File.WriteAllText(Path.Combine(watched, "note.txt"), "x")
+                Dim until As DateTime = DateTime.Now.AddSeconds(5)
+                Do While WatcherEventCounter = 0 AndAlso DateTime.Now < until
+                    player.Wait(100)
+                Loop
+                player.Wait(300)
+                ' The watcher's events come on other threads, so an alert slot may be left empty.
+                Dim alerts = WatcherBag.Skip(1).Take(WatcherEventCounter).Where(Function(a) a IsNot Nothing).ToArray()
+                Assert.NotEmpty(alerts)
+                Assert.All(alerts, Sub(a) Assert.Contains("note.txt", a))
+                player.Run("Button2_Click")
+                Assert.Contains("note.txt", f.LB_AlertFileName.Text)
+            End Using
+        Finally
+            Directory.Delete(watched, True)
+        End Try
+    End Sub
+End Class

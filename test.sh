@@ -1,6 +1,7 @@
 #!/usr/bin/env bash
 # Builds the three programs and their test projects, then runs every test under Mono (inside
 # Xvfb when there is no display). Prints "N passed, N failed" and exits non-zero on any failure.
+# The product manager's tests need the SQL Server stand-in running (stubs/sqlserver/start.sh).
 set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
@@ -11,10 +12,12 @@ projects=(
   002_FenreRex/src/FenreRex.csproj
   001_ZENTEVELLibrary/tests/ZENTEVELLibrary.Tests.vbproj
   002_FenreRex/tests/App.Tests/App.Tests.vbproj
+  002_FenreRex/tests/FenreRex.Tests/FenreRex.Tests.csproj
 )
 tests=(
   001_ZENTEVELLibrary/tests/bin/Debug/net48/ZENTEVELLibrary.Tests.dll
   002_FenreRex/tests/App.Tests/bin/Debug/net48/App.Tests.dll
+  002_FenreRex/tests/FenreRex.Tests/bin/Debug/net48/FenreRex.Tests.dll
 )
 for p in "${projects[@]}"; do
   dotnet build -nologo -v q "$p"

@@ -85,6 +85,17 @@ CREATE PROCEDURE Operator_getAccountInfo(IN Account VARCHAR(50))
     SELECT o.id, o.OpNo, o.OpName, o.Pwd, o.RoseType, o.OpNameEn FROM Operators o WHERE o.OpNo = Account$$
 CREATE PROCEDURE MainText()
     SELECT CompanyName FROM Company ORDER BY id LIMIT 1$$
+CREATE PROCEDURE Company_GetModel()
+    SELECT id, CompanyName, CompanyNameEn, tel, fax, email, addr, webUrl FROM Company ORDER BY id LIMIT 1$$
+-- The one company row, made when there is none.
+CREATE PROCEDURE Company_Update(IN CompanyName VARCHAR(100), IN CompanyNameEn VARCHAR(100), IN tel VARCHAR(50),
+    IN fax VARCHAR(50), IN email VARCHAR(50), IN addr VARCHAR(200), IN webUrl VARCHAR(100))
+BEGIN
+    IF NOT EXISTS(SELECT 1 FROM Company) THEN INSERT INTO Company (CompanyName) VALUES (CompanyName); END IF;
+    UPDATE Company c SET c.CompanyName = CompanyName, c.CompanyNameEn = IFNULL(CompanyNameEn, ''), c.tel = IFNULL(tel, ''),
+        c.fax = IFNULL(fax, ''), c.email = IFNULL(email, ''), c.addr = IFNULL(addr, ''), c.webUrl = IFNULL(webUrl, '')
+    WHERE c.id = (SELECT MIN(id) FROM (SELECT id FROM Company) k);
+END$$
 DELIMITER ;
 
 -- ---- customers and suppliers, each with a category tree ----

@@ -392,10 +392,10 @@ namespace FenreRex
         #region 获取产品信息
         private void getdate()
         {
-            Paging page = new Paging();
+            Function.Paging page = new Function.Paging();
             // The query uses the shared static Strwhere, PageSize and Colums, sorted newest Prd_ID
             // first. Any filter set elsewhere stays in force for later pages.
-            Paging newPage = BLL.Product.GetSeriesListPaged(BLL.Product.PageSize, BLL.Product.Strwhere, "Prd_ID desc", BLL.Product.Colums);
+            Function.Paging newPage = BLL.Product.GetSeriesListPaged(BLL.Product.PageSize, BLL.Product.Strwhere, "Prd_ID desc", BLL.Product.Colums);
             dser = newPage.List;
             // Recount, pageindex and CurrentPage are set by the paging call above. CurrentPage
             // acts as the page count.

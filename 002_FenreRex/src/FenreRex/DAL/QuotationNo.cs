@@ -2,7 +2,6 @@ using System;
 using System.Data;
 using System.Text;
 using System.Data.SqlClient;
-using FenreRex.DBUtility;
 using FenreRex.Function;
 namespace FenreRex.DAL
 {

@@ -40,7 +40,7 @@ namespace FenreRex.Function
 			insertCmd.Parameters.Add("@OrderNO", SqlDbType.NVarChar,50, "OrderNO");
 			insertCmd.Parameters.Add("@Prd_itemNO", SqlDbType.NVarChar,30, "Prd_itemNO");
 			insertCmd.Parameters.Add("@Prd_Size", SqlDbType.NVarChar,50, "Prd_Size");
-			insertCmd.Parameters.Add("@PCSCTN", SqlDbType.Int,4, "PCSCTN");
+			insertCmd.Parameters.Add("@PCSPIN", SqlDbType.Int,4, "PCSPIN");
 			insertCmd.Parameters.Add("@Measure", SqlDbType.Float,8, "Measure");
 			insertCmd.Parameters.Add("@CTN", SqlDbType.Int,4, "CTN");
 			insertCmd.Parameters.Add("@PCS", SqlDbType.Int,4, "PCS");
@@ -61,7 +61,7 @@ namespace FenreRex.Function
 			updateCmd.Parameters.Add("@OrderNO", SqlDbType.NVarChar,50, "OrderNO");
 			updateCmd.Parameters.Add("@Prd_itemNO", SqlDbType.NVarChar,30, "Prd_itemNO");
 			updateCmd.Parameters.Add("@Prd_Size", SqlDbType.NVarChar,50, "Prd_Size");
-			updateCmd.Parameters.Add("@PCSCTN", SqlDbType.Int,4, "PCSCTN");
+			updateCmd.Parameters.Add("@PCSPIN", SqlDbType.Int,4, "PCSPIN");
 			updateCmd.Parameters.Add("@Measure", SqlDbType.Float,8, "Measure");
 			updateCmd.Parameters.Add("@CTN", SqlDbType.Int,4, "CTN");
 			updateCmd.Parameters.Add("@PCS", SqlDbType.Int,4, "PCS");

@@ -1,0 +1,47 @@
+using System.Drawing;
+using System.Windows.Forms;
+
+namespace FenreRex.Function
+{
+    /// <summary>
+    /// 小对话框的共同部分：一组“标题 + 输入框”，确定和取消按钮。
+    /// </summary>
+    public class SimpleDialog : Form
+    {
+        protected readonly TableLayoutPanel Fields = new TableLayoutPanel { Dock = DockStyle.Fill, ColumnCount = 2, AutoScroll = true, Padding = new Padding(8) };
+        protected readonly Button OkButton = new Button { Text = "确定", DialogResult = DialogResult.OK };
+        protected readonly Button CancelButton2 = new Button { Text = "取消", DialogResult = DialogResult.Cancel };
+
+        public SimpleDialog(string title)
+        {
+            Text = title;
+            StartPosition = FormStartPosition.CenterParent;
+            FormBorderStyle = FormBorderStyle.FixedDialog;
+            MaximizeBox = MinimizeBox = false;
+            ClientSize = new Size(380, 160);
+            Fields.ColumnStyles.Add(new ColumnStyle(SizeType.Absolute, 90));
+            Fields.ColumnStyles.Add(new ColumnStyle(SizeType.Percent, 100));
+            var buttons = new FlowLayoutPanel { Dock = DockStyle.Bottom, FlowDirection = FlowDirection.RightToLeft, Height = 36 };
+            buttons.Controls.Add(CancelButton2);
+            buttons.Controls.Add(OkButton);
+            Controls.Add(Fields);
+            Controls.Add(buttons);
+            AcceptButton = OkButton;
+            CancelButton = CancelButton2;
+        }
+
+        /// <summary>加一行：标题和输入框（或其它控件）。</summary>
+        protected T AddField<T>(string title, T input) where T : Control
+        {
+            input.Anchor = AnchorStyles.Left | AnchorStyles.Right;
+            Fields.Controls.Add(new Label { Text = title, AutoSize = true, Anchor = AnchorStyles.Left });
+            Fields.Controls.Add(input);
+            return input;
+        }
+
+        protected TextBox AddField(string title, string value = "")
+        {
+            return AddField(title, new TextBox { Text = value ?? "" });
+        }
+    }
+}

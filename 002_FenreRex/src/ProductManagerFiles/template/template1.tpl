@@ -1,0 +1,1 @@
+Catalogue player template placeholder: the player it stands for is not rebuilt.

@@ -53,7 +53,6 @@ namespace FenreRex
 			ViewProductfrm.Show();
 			ViewProductfrm.WindowState=FormWindowState.Normal;
 			ViewProductfrm.FormBorderStyle=FormBorderStyle.Fixed3D;
-			ViewProductfrm.TopLevel=false;
 		}
 
 		private void tsmAddProduct_Click(object sender, EventArgs e)

@@ -1,6 +1,6 @@
 // Part of the SQL Server stand-in: the smallest rewrite of the program's T-SQL text that MariaDB
 // runs: [names], N'...' literals, DELETE without FROM, TOP n, + on strings, CAST AS varchar/int,
-// GETDATE, ISNULL, LEN, CHARINDEX, @@IDENTITY. Everything else is passed as written.
+// GETDATE, ISNULL, LEN, CHARINDEX, @@IDENTITY, "\" in literals. Everything else is passed as written.
 using System.Text;
 using System.Text.RegularExpressions;
 
@@ -26,9 +26,14 @@ static class TSql
         public override string ToString() => Value;
     }
 
-    public static string ToMariaDb(string sql)
+    // T-SQL takes "\" in a string literal as itself. A statement runs in MariaDB's default mode,
+    // where "\" escapes, so there it is doubled; text that a procedure runs keeps the procedure's
+    // mode (NO_BACKSLASH_ESCAPES, set by the schema scripts).
+    public static string ToMariaDb(string sql, bool inProcedure = false)
     {
         List<Token> tokens = Tokenize(sql);
+        if (!inProcedure)
+            foreach (Token t in tokens.Where(t => t.Kind == Kind.Text)) t.Value = t.Value.Replace("\\", "\\\\");
         var statements = new StringBuilder();
         var current = new List<Token>();
         foreach (Token t in tokens)

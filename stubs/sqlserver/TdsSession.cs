@@ -154,8 +154,6 @@ sealed class TdsSession
 
         db = new MySqlConnection(mariadb + ";AllowUserVariables=True");
         db.Open();
-        // T-SQL strings take "\" literally.
-        using (var mode = Command("SET SESSION sql_mode = CONCAT(@@sql_mode, ',NO_BACKSLASH_ESCAPES')")) mode.ExecuteNonQuery();
         UseDatabase(loginDatabase);
 
         EnvChange(w, 1, loginDatabase, "master");
@@ -302,7 +300,7 @@ sealed class TdsSession
             string spec = fragments.FirstOrDefault(f => f.TrimEnd('*').Equals(name, StringComparison.OrdinalIgnoreCase));
             if (spec == null || value is not string text) return value;
             if (spec.EndsWith('*')) text = text.Replace("''", "'");
-            return TSql.ToMariaDb(text);
+            return TSql.ToMariaDb(text, inProcedure: true);
         }
 
         var args = new List<string>();
@@ -394,8 +392,11 @@ sealed class TdsSession
         string current = db.Database;
         using (var create = Command($"CREATE DATABASE `{name.Replace("`", "``")}`")) create.ExecuteNonQuery();
         db.ChangeDatabase(name);
+        // The script may change the session's sql_mode for its procedures; this session's own stays.
+        using (var save = Command("SET @standin_mode = @@SESSION.sql_mode")) save.ExecuteNonQuery();
         foreach (string statement in ScriptStatements(File.ReadAllText(file)))
             using (var run = Command(statement)) run.ExecuteNonQuery();
+        using (var restore = Command("SET SESSION sql_mode = @standin_mode")) restore.ExecuteNonQuery();
         if (!string.IsNullOrEmpty(current)) db.ChangeDatabase(current);
     }
 

@@ -12,9 +12,9 @@ namespace FenreRex.Function
         public string FileName(string strText)
         {
             string strName = "";
-            // With no backslash, LastIndexOf gives -1, so the whole string comes back. For
-            // example, C:\a\b.txt gives b.txt.
-            strName = strText.Substring(strText.LastIndexOf("\\") + 1);
+            // With no backslash (or this platform's separator), the index is -1, so the whole
+            // string comes back. For example, C:\a\b.txt gives b.txt.
+            strName = strText.Substring(strText.LastIndexOfAny(new[] { '\\', System.IO.Path.DirectorySeparatorChar }) + 1);
             return strName;
         }
         public string FilenameNOex(string strText)

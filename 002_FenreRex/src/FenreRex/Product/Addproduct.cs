@@ -3306,7 +3306,7 @@ namespace FenreRex.Product {
 
 		private void listBox1_SelectedIndexChanged(object sender, System.EventArgs e) {
 			if( listBox1.SelectedItem!=null )
-				pictureBox1.ImageLocation=listBox1.SelectedItem.ToString();
+				pictureBox1.ImageLocation=listBox1.SelectedItem.ToString().Replace('\\',System.IO.Path.DirectorySeparatorChar);
 		}
 
 		/// <summary>

@@ -1,4 +1,5 @@
 using System;
+using System.IO;
 using System.Drawing;
 using System.Windows.Forms;
 
@@ -87,18 +88,18 @@ namespace FenreRex.Product
             {
                 if (System.IO.File.Exists(path))
                 {
-                    Image img = Image.FromFile(path);
+                    Image img = Image.FromFile(path.Replace('\\', Path.DirectorySeparatorChar));
                     this.Width = img.Width;
                     this.Height = img.Height;
                     // ImageLocation loads the file again by path rather than reusing img.
-                    pictureBox1.ImageLocation = path;
+                    pictureBox1.ImageLocation = path.Replace('\\', Path.DirectorySeparatorChar);
                 }
             }
             catch
             {
                 // Any load failure, such as an unreadable image, falls back to err.jpg in the
                 // Picture folder beside the executable.
-                pictureBox1.ImageLocation = Application.StartupPath + @"\Picture\err.jpg";
+                pictureBox1.ImageLocation = Path.Combine(Application.StartupPath, "Picture", "err.jpg");
             }
         }
         private void pictureBox1_DoubleClick(object sender, System.EventArgs e)

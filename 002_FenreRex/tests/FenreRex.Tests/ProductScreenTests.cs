@@ -1,0 +1,80 @@
+using System;
+using System.Data;
+using System.Drawing;
+using System.IO;
+using System.Linq;
+using System.Reflection;
+using System.Windows.Forms;
+using FenreRex;
+using FenreRex.Product;
+using Xunit;
+using static ScreenTests;
+
+// The product screens: adding a product with pictures and a category in Addproduct, the list in
+// ViewProduct, and deleting it there.
+public class ProductScreenTests
+{
+    static T Field<T>(object form, string name) =>
+        (T)form.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).GetValue(form);
+
+    static void Set(object form, string name, object value) =>
+        form.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic).SetValue(form, value);
+
+    [Fact]
+    public void Product_AddedWithTwoPictures_IsListedAndDeleted_AndNeedsAnItemNumber()
+    {
+        string source = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"));
+        Directory.CreateDirectory(source);
+        string item = "T" + Guid.NewGuid().ToString("N").Substring(0, 6);
+        string folder = Path.Combine(Application.StartupPath, "Picture", "Test" + item);
+        try
+        {
+            foreach (string name in new[] { item + "-a.jpg", item + "-b.jpg" })
+                using (var picture = new Bitmap(40, 30)) picture.Save(Path.Combine(source, name), System.Drawing.Imaging.ImageFormat.Jpeg);
+
+            using (var add = new Addproduct(1, 0))
+            {
+                add.Show();
+                Application.DoEvents();
+                Set(add, "sid", "2");
+                Set(add, "Epath", "Test" + item);
+                Field<TextBox>(add, "txtTreeId").Text = "玩具\\车";
+                Field<TextBox>(add, "txtPrd_CName").Text = "测试车";
+                Assert.Equal(1, Answering(DialogResult.OK, () => Run(add, "btnSave_Click", add, EventArgs.Empty)));
+
+                Field<TextBox>(add, "txtPrd_itemNO").Text = item;
+                foreach (string name in new[] { item + "-a.jpg", item + "-b.jpg" })
+                    Field<ListBox>(add, "listBox1").Items.Add(Path.Combine(source, name));
+                Answering(DialogResult.OK, () => Run(add, "btnSave_Click", add, EventArgs.Empty));
+                Assert.Equal(DialogResult.OK, add.DialogResult);
+            }
+            Assert.True(File.Exists(Path.Combine(folder, item + "-a.jpg")));
+            Assert.True(File.Exists(Path.Combine(folder, item + "-b.jpg")));
+
+            FenreRex.BLL.Product.Strwhere = " Prd_ItemNo='" + item + "'";
+            FenreRex.BLL.Product.pageindex = 1;
+            using (var view = new ViewProduct())
+            {
+                view.Show();
+                Application.DoEvents();
+                DataTable page = Field<DataTable>(view, "dser");
+                Assert.Single(page.Rows.Cast<DataRow>());
+                DataRow row = page.Rows[0];
+                Assert.Equal("测试车", row["Prd_CName"]);
+                Assert.Equal(2, (int)row["TreeId"]);
+                Assert.Equal(item + "-a.jpg," + item + "-b.jpg", row["PictureName"]);
+                Assert.Equal("Picture\\Test" + item + item + "-a.jpg,", row["PictureName2"]);
+
+                Answering(DialogResult.OK, () => Run(view, "DeleteProduct", row["Prd_ID"].ToString()));
+                Assert.Empty(Field<DataTable>(view, "dser").Rows.Cast<DataRow>());
+            }
+            Assert.False(File.Exists(Path.Combine(folder, item + "-a.jpg")));
+        }
+        finally
+        {
+            FenreRex.BLL.Product.Strwhere = "";
+            Directory.Delete(source, true);
+            if (Directory.Exists(folder)) Directory.Delete(folder, true);
+        }
+    }
+}

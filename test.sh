@@ -29,7 +29,7 @@ status=0
 for t in "${tests[@]}"; do
   # A test folder may hold its own copy of the runner (the Player's tests: see App.Tests.vbproj).
   r=$runner; [ -f "$(dirname "$t")/xunit.console.exe" ] && r=$(dirname "$t")/xunit.console.exe
-  cmd=(mono "$r" "$t" -noshadow -xml "$results/$(basename "$t").xml")
+  cmd=(mono "$r" "$t" -noshadow -noappdomain -xml "$results/$(basename "$t").xml")
   if [ -n "${DISPLAY:-}" ]; then "${cmd[@]}" || status=1
   else xvfb-run -a -s "-screen 0 1280x1024x24" "${cmd[@]}" || status=1; fi
 done

@@ -165,4 +165,4 @@ CREATE PROCEDURE Product_GetMaxId(OUT MaxId INT)
     SELECT IFNULL(MAX(id), 0) INTO MaxId FROM product$$
 DELIMITER ;
 
-INSERT INTO productsort (sid, pid, sortname, sortnameEn, dir) VALUES (1, 0, '玩具', 'Toys', '1,2,3');
+INSERT INTO productsort (sid, pid, sortname, sortnameEn, dir) VALUES (1, 0, '玩具', 'Toys', '1,2,3'), (2, 0, '礼品', 'Gifts', '4');

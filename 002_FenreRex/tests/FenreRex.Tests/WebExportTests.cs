@@ -1,0 +1,93 @@
+using System;
+using System.Collections;
+using System.Data;
+using System.Data.SqlClient;
+using System.Drawing;
+using System.IO;
+using System.Linq;
+using System.Net;
+using System.Reflection;
+using System.Windows.Forms;
+using FenreRex;
+using Xunit;
+using static ScreenTests;
+
+// Exporting products to the web site through WebSiteFrm's own code: the rows go to the web site's
+// database (the stand-in's second database), the pictures to its FTP server (build/ftp-server.sh).
+public class WebExportTests
+{
+    static T Field<T>(object form, string name) =>
+        (T)form.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).GetValue(form);
+
+    [Fact]
+    public void Export_OfTwoProducts_ReachesTheWebDatabaseAndTheFtpFolder()
+    {
+        string tag = Guid.NewGuid().ToString("N").Substring(0, 6);
+        string pictures = Path.Combine(Application.StartupPath, "Picture", "Web" + tag);
+        string local = Path.Combine(Path.GetTempPath(), "web-" + tag);
+        Directory.CreateDirectory(pictures);
+        Directory.CreateDirectory(local);
+        var ids = new int[2];
+        try
+        {
+            for (int i = 0; i < 2; i++)
+            {
+                using (var picture = new Bitmap(300, 200)) picture.Save(Path.Combine(pictures, "w" + i + ".jpg"), System.Drawing.Imaging.ImageFormat.Jpeg);
+                ids[i] = FenreRex.BLL.Product.Add(new Hashtable { ["Prd_ItemNo"] = "W" + tag + i, ["Prd_CName"] = "网站产品" + i, ["TreeId"] = "2",
+                    ["PicturePath"] = "Picture\\Web" + tag, ["PictureName"] = "w" + i + ".jpg", ["Price2"] = "3.5" });
+            }
+            // As the program opens it: a screen of the main window (ViewProduct passes its MdiParent).
+            Assert.True(new FenreRex.DAL.Operator("sys", "admin").login());
+            using (var main = new Main())
+            using (var web = new WebSiteFrm(string.Join(",", ids)) { MdiParent = main })
+            {
+                main.Show();
+                web.Show();
+                Application.DoEvents();
+                Field<TextBox>(web, "txtFold").Text = local;
+                Assert.Equal(1, Answering(DialogResult.OK, () =>
+                {
+                    Run(web, "toWebSiteBtn_Click", web, EventArgs.Empty);
+                    DateTime until = DateTime.Now.AddSeconds(60);
+                    while (DateTime.Now < until && !Field<Button>(web, "toWebSiteBtn").Enabled)
+                    {
+                        Application.DoEvents();
+                        System.Threading.Thread.Sleep(50);
+                    }
+                }));
+            }
+
+            using (var c = new SqlConnection(DataAccess.websiteConnstr))
+            using (var select = new SqlCommand("SELECT number, name, SoftZlbh, smallimageurl FROM product WHERE number LIKE @n ORDER BY number", c))
+            {
+                select.Parameters.AddWithValue("@n", "W" + tag + "%");
+                var rows = new DataTable();
+                new SqlDataAdapter(select).Fill(rows);
+                Assert.Equal(new object[] { "W" + tag + "0", "W" + tag + "1" }, rows.Rows.Cast<DataRow>().Select(r => r["number"]).ToArray());
+                Assert.Equal("网站产品0", rows.Rows[0]["name"]);
+                Assert.Equal("2", rows.Rows[0]["SoftZlbh"]);
+            }
+            var ftp = (FtpWebRequest)WebRequest.Create("ftp://127.0.0.1/mpcs/Files/ProductFile/Web" + tag + "/");
+            ftp.Method = WebRequestMethods.Ftp.ListDirectory;
+            ftp.Credentials = new NetworkCredential("standin", "standin");
+            using (var reader = new StreamReader(ftp.GetResponse().GetResponseStream()))
+            {
+                string[] uploaded = reader.ReadToEnd().Split(new[] { '\r', '\n' }, StringSplitOptions.RemoveEmptyEntries).Select(Path.GetFileName).OrderBy(f => f).ToArray();
+                Assert.Equal(new[] { "w0.jpg", "w0_small.jpg", "w1.jpg", "w1_small.jpg" }, uploaded);
+            }
+        }
+        finally
+        {
+            foreach (int id in ids) if (id > 0) FenreRex.BLL.Product.delProduct(id.ToString());
+            using (var c = new SqlConnection(DataAccess.websiteConnstr))
+            using (var delete = new SqlCommand("DELETE FROM product WHERE number LIKE @n", c))
+            {
+                delete.Parameters.AddWithValue("@n", "W" + tag + "%");
+                c.Open();
+                delete.ExecuteNonQuery();
+            }
+            Directory.Delete(pictures, true);
+            Directory.Delete(local, true);
+        }
+    }
+}

@@ -35,7 +35,9 @@ namespace FenreRex.DAL
 			parameters[0].Value = model.ContainerName;
 			parameters[1].Value = model.ContainerSize;
 
-			object obj = null;
+			SqlCommand cmd = DataBase.CreatCmd(strSql.ToString(), parameters);
+			object obj = cmd.ExecuteScalar();
+			cmd.Connection.Close();
 			if (obj == null)
 			{
 				return 1;
@@ -65,6 +67,9 @@ namespace FenreRex.DAL
 
 
 
+			SqlCommand run = DataBase.CreatCmd(strSql.ToString(), parameters);
+			run.ExecuteNonQuery();
+			run.Connection.Close();
 		}
 
 		/// <summary>
@@ -83,6 +88,9 @@ namespace FenreRex.DAL
 			parameters[0].Value = id;
 			parameters[1].Value = ContainerName;
 
+			SqlCommand run = DataBase.CreatCmd(strSql.ToString(), parameters);
+			run.ExecuteNonQuery();
+			run.Connection.Close();
 		}
 
 		/// <summary>
@@ -99,7 +107,11 @@ namespace FenreRex.DAL
 				strSql.Append(" where "+strWhere);
 			}
 
-			return null;
+			SqlCommand cmd = DataBase.CreatCmd(strSql.ToString());
+			DataSet ds = new DataSet();
+			new SqlDataAdapter(cmd).Fill(ds);
+			cmd.Connection.Close();
+			return ds;
 		}
 		public DataTable GetList()
 		{

@@ -60,7 +60,9 @@ namespace FenreRex.DAL
 			parameters[10].Value = model.MomeyParam;
 			parameters[11].Value = model.CreateDate;
 
-            object obj = null;
+			SqlCommand cmd = DataBase.CreatCmd(strSql.ToString(), parameters);
+			object obj = cmd.ExecuteScalar();
+			cmd.Connection.Close();
 			if (obj == null)
 			{
                 return 1;
@@ -119,6 +121,9 @@ namespace FenreRex.DAL
 			parameters[10].Value = model.CTNParam;
 			parameters[11].Value = model.MomeyParam;
 			parameters[12].Value = model.CreateDate;
+			SqlCommand run = DataBase.CreatCmd(strSql.ToString(), parameters);
+			run.ExecuteNonQuery();
+			run.Connection.Close();
 		}
 
 		/// <summary>
@@ -135,6 +140,9 @@ namespace FenreRex.DAL
 			parameters[0].Value = id;
 
 
+			SqlCommand run = DataBase.CreatCmd(strSql.ToString(), parameters);
+			run.ExecuteNonQuery();
+			run.Connection.Close();
 		}
 		/// <summary>
 		/// 得到数据列表
@@ -150,7 +158,11 @@ namespace FenreRex.DAL
 			{
 				strSql.Append(" where "+strWhere);
 			}
-			return null;
+			SqlCommand cmd = DataBase.CreatCmd(strSql.ToString());
+			DataSet ds = new DataSet();
+			new SqlDataAdapter(cmd).Fill(ds);
+			cmd.Connection.Close();
+			return ds;
 		}
 
 		#endregion  BasicMethod

@@ -14,9 +14,6 @@ using static ScreenTests;
 // Publishing the product catalogue to a CD folder through CDFrm's own code.
 public class CatalogueTests
 {
-    static T Field<T>(object form, string name) =>
-        (T)form.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).GetValue(form);
-
     [Fact]
     public void Publish_WritesTheTwoProductsAndTheirThumbnails_AndNeedsMusic()
     {

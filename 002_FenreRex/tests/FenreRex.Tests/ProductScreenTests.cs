@@ -14,9 +14,6 @@ using static ScreenTests;
 // ViewProduct, and deleting it there.
 public class ProductScreenTests
 {
-    static T Field<T>(object form, string name) =>
-        (T)form.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).GetValue(form);
-
     static void Set(object form, string name, object value) =>
         form.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic).SetValue(form, value);
 

@@ -19,9 +19,6 @@ public class ScreenJobTests
 {
     static string Unique(string prefix) => prefix + Guid.NewGuid().ToString("N").Substring(0, 6);
 
-    static T Field<T>(object form, string name) =>
-        (T)form.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).GetValue(form);
-
     static TextBox[] Inputs(Form dialog) =>
         Field<Control>(dialog, "Fields").Controls.OfType<TextBox>().ToArray();
 
@@ -181,9 +178,6 @@ public class ScreenJobTests
             File.WriteAllText(Path.Combine(folder, "FormLayout", "列名设置.ini"), ini);
         }
     }
-
-    static System.Collections.Generic.IEnumerable<Control> AllControls(Control c) =>
-        c.Controls.Cast<Control>().SelectMany(x => new[] { x }.Concat(AllControls(x)));
 
     [Fact]
     public void Formula_AddedInItsScreen_IsUsedByTheBoxSizeRules()

@@ -39,6 +39,12 @@ public class ScreenTests
         Application.DoEvents();
     }
 
+    internal static T Field<T>(object form, string name) =>
+        (T)form.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).GetValue(form);
+
+    internal static System.Collections.Generic.IEnumerable<Control> AllControls(Control c) =>
+        c.Controls.Cast<Control>().SelectMany(x => new[] { x }.Concat(AllControls(x)));
+
     internal static object Run(object target, string method, params object[] args)
     {
         return target.GetType().GetMethod(method, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).Invoke(target, args);

@@ -14,9 +14,6 @@ using static ScreenTests;
 // folder, and the container table's own SQL.
 public class SettingAndStartTests
 {
-    static T Field<T>(object form, string name) =>
-        (T)form.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).GetValue(form);
-
     static Control Fields(Form f) => (Control)typeof(FenreRex.Function.SimpleDialog).GetField("Fields", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(f);
 
     [Fact]
@@ -103,9 +100,6 @@ public class SettingAndStartTests
             File.WriteAllText(file, before);
         }
     }
-
-    static System.Collections.Generic.IEnumerable<Control> AllControls(Control c) =>
-        c.Controls.Cast<Control>().SelectMany(x => new[] { x }.Concat(AllControls(x)));
 
     [Fact]
     public void Containers_AreWrittenAndReadByTheirOwnSql()

@@ -16,9 +16,6 @@ using static ScreenTests;
 // database (the stand-in's second database), the pictures to its FTP server (build/ftp-server.sh).
 public class WebExportTests
 {
-    static T Field<T>(object form, string name) =>
-        (T)form.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).GetValue(form);
-
     [Fact]
     public void Export_OfTwoProducts_ReachesTheWebDatabaseAndTheFtpFolder()
     {

@@ -74,4 +74,25 @@ public class ProductScreenTests
             if (Directory.Exists(folder)) Directory.Delete(folder, true);
         }
     }
+
+    [Fact]
+    public void ExcelExport_WritesTheSelectedProductsToTheReportFile()
+    {
+        string here = Environment.CurrentDirectory;
+        string report = Path.Combine(Application.StartupPath, "C:", "report.xls");
+        try
+        {
+            Environment.CurrentDirectory = Application.StartupPath;
+            using (var export = new FenreRex.ExportFile.ExportExcel("1,2", "产品")) export.Export();
+            string workbook = File.ReadAllText(report);
+            Assert.Contains("EllanorProduct_Thumbnails_Top", workbook);
+            Assert.Contains("A1001", workbook);
+            Assert.Contains("布娃娃", workbook);
+        }
+        finally
+        {
+            Environment.CurrentDirectory = here;
+            File.Delete(report);
+        }
+    }
 }

@@ -50,7 +50,7 @@ public class ScreenJobTests
     }
 
     [Fact]
-    public void Operator_AddedWithoutARight_SeesThatMenuDisabled_AndADuplicateIsRefused()
+    public void Operator_AddedWithoutARight_SeesThatMenuDisabled_ChangesItsPassword_AndADuplicateIsRefused()
     {
         string account = Unique("op");
         using (var form = new OperatorFrm())
@@ -68,6 +68,20 @@ public class ScreenJobTests
         try
         {
             Assert.True(new Operator(account, "pw").login());
+            using (var change = new ChangePwdFrm())
+            {
+                change.Show();
+                TextBox[] boxes = AllControls(change).OfType<TextBox>().ToArray();
+                boxes[0].Text = "wrong";
+                boxes[1].Text = boxes[2].Text = "pw2";
+                Button ok = Field<Button>(change, "OkButton");
+                Assert.Equal(1, Answering(DialogResult.OK, () => ok.PerformClick()));
+                Assert.Equal(DialogResult.None, change.DialogResult);
+                boxes[0].Text = "pw";
+                Answering(DialogResult.OK, () => ok.PerformClick());
+            }
+            Assert.False(new Operator(account, "pw").login());
+            Assert.True(new Operator(account, "pw2").login());
             using (var main = new Main())
             {
                 main.Show();

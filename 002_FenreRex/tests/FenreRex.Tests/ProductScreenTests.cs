@@ -11,19 +11,20 @@ using Xunit;
 using static ScreenTests;
 
 // The product screens: adding a product with pictures and a category in Addproduct, the list in
-// ViewProduct, and deleting it there.
+// ViewProduct (rows and thumbnails), deleting it there, and the Excel export.
 public class ProductScreenTests
 {
     static void Set(object form, string name, object value) =>
         form.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic).SetValue(form, value);
 
     [Fact]
-    public void Product_AddedWithTwoPictures_IsListedAndDeleted_AndNeedsAnItemNumber()
+    public void Product_AddedWithTwoPictures_IsListedAsRowAndThumbnail_AndDeleted_AndNeedsAnItemNumber()
     {
         string source = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"));
         Directory.CreateDirectory(source);
         string item = "T" + Guid.NewGuid().ToString("N").Substring(0, 6);
         string folder = Path.Combine(Application.StartupPath, "Picture", "Test" + item);
+        string mode = ViewProduct.ModeFlag;
         try
         {
             foreach (string name in new[] { item + "-a.jpg", item + "-b.jpg" })
@@ -62,6 +63,17 @@ public class ProductScreenTests
                 Assert.Equal(item + "-a.jpg," + item + "-b.jpg", row["PictureName"]);
                 Assert.Equal("Picture\\Test" + item + item + "-a.jpg,", row["PictureName2"]);
 
+                Run(view, "tsbPictrueMode_Click", view, EventArgs.Empty);
+                var pane = Field<FotoVision.PhotosPane>(view, "photosPane");
+                Panel cell = Field<FlowLayoutPanel>(pane, "thumbnails").Controls.Cast<Panel>().Single();
+                Assert.Equal(item, cell.Controls.OfType<Label>().Single().Text);
+                Assert.Equal(new Size(40, 30), cell.Controls.OfType<PictureBox>().Single().Image.Size);
+                Run(cell, "OnDoubleClick", EventArgs.Empty);
+                Assert.Equal(FotoVision.PhotosMode.PhotoShow, pane.Mode);
+                Assert.Same(cell.Controls.OfType<PictureBox>().Single().Image, Field<PictureBox>(pane, "photo").Image);
+                Run(view, "tsbRecordMode_Click", view, EventArgs.Empty);
+                Assert.True(Field<DataGridView>(view, "dataGridView1").Visible);
+
                 Answering(DialogResult.OK, () => Run(view, "DeleteProduct", row["Prd_ID"].ToString()));
                 Assert.Empty(Field<DataTable>(view, "dser").Rows.Cast<DataRow>());
             }
@@ -69,6 +81,7 @@ public class ProductScreenTests
         }
         finally
         {
+            ViewProduct.ModeFlag = mode;
             FenreRex.BLL.Product.Strwhere = "";
             Directory.Delete(source, true);
             if (Directory.Exists(folder)) Directory.Delete(folder, true);

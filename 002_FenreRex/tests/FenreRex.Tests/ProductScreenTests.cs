@@ -10,7 +10,7 @@ using FenreRex.Product;
 using Xunit;
 using static ScreenTests;
 
-// The product screens: adding a product with pictures and a category in Addproduct, the list in
+// The product screens: adding and editing a product with pictures and a category in Addproduct, the list in
 // ViewProduct (rows and thumbnails), deleting it there, and the Excel export.
 public class ProductScreenTests
 {
@@ -18,7 +18,7 @@ public class ProductScreenTests
         form.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic).SetValue(form, value);
 
     [Fact]
-    public void Product_AddedWithTwoPictures_IsListedAsRowAndThumbnail_AndDeleted_AndNeedsAnItemNumber()
+    public void Product_AddedWithTwoPictures_IsListedAsRowAndThumbnail_EditedAndDeleted_AndNeedsAnItemNumber()
     {
         string source = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"));
         Directory.CreateDirectory(source);
@@ -63,7 +63,18 @@ public class ProductScreenTests
                 Assert.Equal(item + "-a.jpg," + item + "-b.jpg", row["PictureName"]);
                 Assert.Equal("Picture\\Test" + item + item + "-a.jpg,", row["PictureName2"]);
 
+                using (var edit = new Addproduct(2, Convert.ToInt32(row["Prd_ID"])))
+                {
+                    edit.Show();
+                    Application.DoEvents();
+                    Assert.Equal("测试车", Field<TextBox>(edit, "txtPrd_CName").Text);
+                    Field<TextBox>(edit, "txtPrd_CName").Text = "测试车二";
+                    Answering(DialogResult.OK, () => Run(edit, "btnSave_Click", edit, EventArgs.Empty));
+                    Assert.Equal(DialogResult.OK, edit.DialogResult);
+                }
+                Run(view, "getdate");
                 Run(view, "tsbPictrueMode_Click", view, EventArgs.Empty);
+                Assert.Equal("测试车二", Field<DataTable>(view, "dser").Rows[0]["Prd_CName"]);
                 var pane = Field<FotoVision.PhotosPane>(view, "photosPane");
                 Panel cell = Field<FlowLayoutPanel>(pane, "thumbnails").Controls.Cast<Panel>().Single();
                 Assert.Equal(item, cell.Controls.OfType<Label>().Single().Text);

@@ -3250,7 +3250,7 @@ namespace FenreRex.Product {
 					string temp=fi.FullName;
 					// Only a file inside this record's own picture folder is deleted from disk.
 					// Files picked from elsewhere are just dropped from the list.
-					if( temp==SetInfo.PictureDir+"\\"+this.PicturePath+"\\"+fi.Name ) {
+					if( temp==new System.IO.FileInfo(SetInfo.PictureDir+"\\"+this.PicturePath+"\\"+fi.Name).FullName ) {
 						try {
 							PictureCommon pc=new PictureCommon("确定移除已上传的图片?");
 							DialogResult diar=pc.ShowDialog();
@@ -3387,7 +3387,7 @@ namespace FenreRex.Product {
 							// Files that already sit in the target folder are skipped. This keeps
 							// pictures loaded by bindProduct from being copied onto themselves or
 							// added to PictureName twice.
-							if( spfi.FullName!=SetInfo.PictureDir+"\\"+this.PicturePath+"\\"+spfi.Name ) {
+							if( spfi.FullName!=new System.IO.FileInfo(SetInfo.PictureDir+"\\"+this.PicturePath+"\\"+spfi.Name).FullName ) {
 								if( !System.IO.File.Exists(SetInfo.PictureDir+"\\"+this.PicturePath+"\\"+fname) ) {
 									spfi.CopyTo(SetInfo.PictureDir+"\\"+this.PicturePath+"\\"+spfi.Name);
 									if( this.PictureName.Trim()=="" )

@@ -13,17 +13,19 @@ using Xunit;
 using static ScreenTests;
 
 // Exporting products to the web site through WebSiteFrm's own code: the rows go to the web site's
-// database (the stand-in's second database), the pictures to its FTP server (build/ftp-server.sh).
+// database (the stand-in's second database), the pictures to its FTP server (build/ftp-server.sh);
+// pictures only; the check that every category is on the web site.
 public class WebExportTests
 {
     [Fact]
-    public void Export_OfTwoProducts_ReachesTheWebDatabaseAndTheFtpFolder()
+    public void Export_OfTwoProducts_ReachesTheWebDatabaseAndTheFtpFolder_AndPicturesOnlyWritesNoRows()
     {
         string tag = Guid.NewGuid().ToString("N").Substring(0, 6);
         string pictures = Path.Combine(Application.StartupPath, "Picture", "Web" + tag);
-        string local = Path.Combine(Path.GetTempPath(), "web-" + tag);
+        string local = Path.Combine(Path.GetTempPath(), "web-" + tag), picturesOnly = local + "-pictures";
         Directory.CreateDirectory(pictures);
         Directory.CreateDirectory(local);
+        Directory.CreateDirectory(picturesOnly);
         var ids = new int[2];
         try
         {
@@ -33,6 +35,17 @@ public class WebExportTests
                 ids[i] = FenreRex.BLL.Product.Add(new Hashtable { ["Prd_ItemNo"] = "W" + tag + i, ["Prd_CName"] = "网站产品" + i, ["TreeId"] = "2",
                     ["PicturePath"] = "Picture\\Web" + tag, ["PictureName"] = "w" + i + ".jpg", ["Price2"] = "3.5" });
             }
+            DataTable WebRows()
+            {
+                using (var c = new SqlConnection(DataAccess.websiteConnstr))
+                using (var select = new SqlCommand("SELECT number, name, SoftZlbh, smallimageurl FROM product WHERE number LIKE @n ORDER BY number", c))
+                {
+                    select.Parameters.AddWithValue("@n", "W" + tag + "%");
+                    var found = new DataTable();
+                    new SqlDataAdapter(select).Fill(found);
+                    return found;
+                }
+            }
             // As the program opens it: a screen of the main window (ViewProduct passes its MdiParent).
             Assert.True(new FenreRex.DAL.Operator("sys", "admin").login());
             using (var main = new Main())
@@ -41,10 +54,10 @@ public class WebExportTests
                 main.Show();
                 web.Show();
                 Application.DoEvents();
-                Field<TextBox>(web, "txtFold").Text = local;
-                Assert.Equal(1, Answering(DialogResult.OK, () =>
+                void Export(string folder, string button) => Assert.Equal(1, Answering(DialogResult.OK, () =>
                 {
-                    Run(web, "toWebSiteBtn_Click", web, EventArgs.Empty);
+                    Field<TextBox>(web, "txtFold").Text = folder;
+                    Run(web, button, web, EventArgs.Empty);
                     DateTime until = DateTime.Now.AddSeconds(60);
                     while (DateTime.Now < until && !Field<Button>(web, "toWebSiteBtn").Enabled)
                     {
@@ -52,18 +65,17 @@ public class WebExportTests
                         System.Threading.Thread.Sleep(50);
                     }
                 }));
+                Export(picturesOnly, "button2_Click");
+                Assert.True(File.Exists(Path.Combine(picturesOnly, "Web" + tag, "w1.jpg")));
+                Assert.True(File.Exists(Path.Combine(picturesOnly, "Web" + tag, "w1_small.jpg")));
+                Assert.Empty(WebRows().Rows.Cast<DataRow>());
+                Export(local, "toWebSiteBtn_Click");
             }
 
-            using (var c = new SqlConnection(DataAccess.websiteConnstr))
-            using (var select = new SqlCommand("SELECT number, name, SoftZlbh, smallimageurl FROM product WHERE number LIKE @n ORDER BY number", c))
-            {
-                select.Parameters.AddWithValue("@n", "W" + tag + "%");
-                var rows = new DataTable();
-                new SqlDataAdapter(select).Fill(rows);
-                Assert.Equal(new object[] { "W" + tag + "0", "W" + tag + "1" }, rows.Rows.Cast<DataRow>().Select(r => r["number"]).ToArray());
-                Assert.Equal("网站产品0", rows.Rows[0]["name"]);
-                Assert.Equal("2", rows.Rows[0]["SoftZlbh"]);
-            }
+            DataTable rows = WebRows();
+            Assert.Equal(new object[] { "W" + tag + "0", "W" + tag + "1" }, rows.Rows.Cast<DataRow>().Select(r => r["number"]).ToArray());
+            Assert.Equal("网站产品0", rows.Rows[0]["name"]);
+            Assert.Equal("2", rows.Rows[0]["SoftZlbh"]);
             var ftp = (FtpWebRequest)WebRequest.Create("ftp://127.0.0.1/mpcs/Files/ProductFile/Web" + tag + "/");
             ftp.Method = WebRequestMethods.Ftp.ListDirectory;
             ftp.Credentials = new NetworkCredential("standin", "standin");
@@ -85,6 +97,39 @@ public class WebExportTests
             }
             Directory.Delete(pictures, true);
             Directory.Delete(local, true);
+            Directory.Delete(picturesOnly, true);
+        }
+    }
+
+    [Fact]
+    public void CategoryCheck_ListsALocalCategoryTheWebSiteLacks_AndTheExportWaitsForIt()
+    {
+        string name = "网站缺" + Guid.NewGuid().ToString("N").Substring(0, 6);
+        FenreRex.BLL.ProductSort.Node_Add("0", name, "Missing");
+        string id = FenreRex.BLL.Product.BindTree2().Rows.Cast<DataRow>().Single(r => (string)r["sortName"] == name)["id"].ToString();
+        string log = Path.Combine(Application.StartupPath, "err.txt");
+        try
+        {
+            Assert.True(new FenreRex.DAL.Operator("sys", "admin").login());
+            using (var main = new Main())
+            using (var web = new WebSiteFrm("1") { MdiParent = main })
+            {
+                main.Show();
+                web.Show();
+                Application.DoEvents();
+                // The check then opens its log in Notepad, which is Windows' own: here that start throws.
+                try { Run(web, "sortCheckBtn_Click", web, EventArgs.Empty); } catch (TargetInvocationException) { }
+                Assert.Contains(name + "(编号" + id + ")", File.ReadAllText(log));
+
+                Field<TextBox>(web, "txtFold").Text = Path.GetTempPath();
+                Assert.Equal(1, Answering(DialogResult.OK, () => Run(web, "toWebSiteBtn_Click", web, EventArgs.Empty)));
+                Assert.True(Field<Button>(web, "toWebSiteBtn").Enabled);
+            }
+        }
+        finally
+        {
+            FenreRex.BLL.ProductSort.Node_Del(id);
+            File.Delete(log);
         }
     }
 }

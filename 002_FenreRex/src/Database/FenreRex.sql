@@ -890,7 +890,7 @@ CREATE PROCEDURE Product_tree2_value(IN ID TEXT)
             UNION ALL SELECT s.id, s.pid, s.sortName, up.depth + 1 FROM ProductSort s JOIN up ON s.id = up.pid)
         SELECT * FROM up) p HAVING COUNT(*) > 0$$
 CREATE PROCEDURE GetProductIDList(IN treeid TEXT)
-    SELECT Prd_ID FROM Products WHERE TreeId = standin_int(treeid)$$
+    SELECT Prd_ID FROM Products WHERE Products.TreeId = standin_int(treeid)$$
 CREATE PROCEDURE Product_Common(IN colums TEXT, IN filter TEXT) COMMENT 'tsql: colums, filter'
     CALL standin_select(CONCAT('SELECT ', IF(TRIM(IFNULL(colums, '')) = '', '*', colums), ' FROM Products',
         IF(TRIM(IFNULL(filter, '')) = '', '', CONCAT(' WHERE ', filter))))$$

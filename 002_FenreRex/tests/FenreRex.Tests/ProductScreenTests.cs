@@ -6,12 +6,13 @@ using System.Linq;
 using System.Reflection;
 using System.Windows.Forms;
 using FenreRex;
+using FenreRex.DAL;
 using FenreRex.Product;
 using Xunit;
 using static ScreenTests;
 
 // The product screens: adding and editing a product with pictures and a category in Addproduct, the list in
-// ViewProduct (rows and thumbnails), deleting it there, and the Excel export.
+// ViewProduct (rows and thumbnails), deleting it there, its category tree, and the Excel export.
 public class ProductScreenTests
 {
     static void Set(object form, string name, object value) =>
@@ -100,6 +101,61 @@ public class ProductScreenTests
     }
 
     [Fact]
+    public void Category_AddedRenamedAndDeletedInTheProductTree()
+    {
+        string name = "树类" + Guid.NewGuid().ToString("N").Substring(0, 6);
+        DataRow Row() => FenreRex.BLL.Product.BindTree2().Rows.Cast<DataRow>().SingleOrDefault(r => ((string)r["sortName"]).StartsWith(name));
+        // The name dialog gets the given name and OK; the confirmation and the message get Yes.
+        void Answer(string text, string handler, ViewProduct view)
+        {
+            var timer = new Timer { Interval = 50 };
+            timer.Tick += (s, e) =>
+            {
+                foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f.Modal).ToArray())
+                    if (f is FormCommon)
+                    {
+                        AllControls(f).OfType<TextBox>().First().Text = text;
+                        Field<Button>(f, "OkButton").PerformClick();
+                    }
+                    else f.DialogResult = DialogResult.Yes;
+            };
+            timer.Start();
+            try { Run(view, handler, view, EventArgs.Empty); }
+            finally { timer.Stop(); }
+        }
+        using (var view = new ViewProduct())
+        {
+            view.Show();
+            Application.DoEvents();
+            Set(view, "isselected", false);
+            Answer(name, "menu2Add_Click", view);
+            DataRow row = Row();
+            Assert.Equal(0, row["pid"]);
+            string id = row["id"].ToString();
+            try
+            {
+                TreeNode node = Field<TreeView>(view, "treeView2").Nodes.Cast<TreeNode>().Single(n => (string)n.Tag == id);
+                Set(view, "selectnode", node);
+                Set(view, "isselected", true);
+                Answer(name + "改", "menu2Mdf_Click", view);
+                Assert.Equal(name + "改", Row()["sortName"]);
+                Assert.Equal(name + "改", node.Text);
+                int product = FenreRex.BLL.Product.Add(new System.Collections.Hashtable { ["Prd_ItemNo"] = name, ["TreeId"] = id });
+                int others = DataBase.RunProcGetTable("GetProductState").Rows.Count - 1;
+                Answer(null, "menu2Del_Click", view);
+                Assert.Null(Row());
+                var left = DataBase.RunProcGetTable("GetProductState").Rows.Cast<DataRow>().Select(r => (int)r["Prd_ID"]).ToArray();
+                Assert.DoesNotContain(product, left);
+                Assert.Equal(others, left.Length);
+            }
+            finally
+            {
+                FenreRex.BLL.ProductSort.Node_Del(id);
+            }
+        }
+    }
+
+    [Fact]
     public void ExcelExport_WritesTheSelectedProductsToTheReportFile()
     {
         string here = Environment.CurrentDirectory;
@@ -107,7 +163,8 @@ public class ProductScreenTests
         try
         {
             Environment.CurrentDirectory = Application.StartupPath;
-            using (var export = new FenreRex.ExportFile.ExportExcel("1,2", "产品")) export.Export();
+            string ids = string.Join(",", DataBase.RunProcGetTable("GetProductState").Rows.Cast<DataRow>().Take(2).Select(r => r["Prd_ID"].ToString()));
+            using (var export = new FenreRex.ExportFile.ExportExcel(ids, "产品")) export.Export();
             string workbook = File.ReadAllText(report);
             Assert.Contains("EllanorProduct_Thumbnails_Top", workbook);
             Assert.Contains("A1001", workbook);

@@ -11,8 +11,9 @@ using FenreRex.Product;
 using Xunit;
 using static ScreenTests;
 
-// The product screens: adding and editing a product with pictures and a category in Addproduct, the list in
-// ViewProduct (rows and thumbnails), deleting it there, its category tree, and the Excel export.
+// The product screens: adding (with a supplier picked from the list) and editing a product with
+// pictures and a category in Addproduct, the list in ViewProduct (rows and thumbnails), deleting it
+// there, its category tree, and the Excel export.
 public class ProductScreenTests
 {
     static void Set(object form, string name, object value) =>
@@ -25,7 +26,7 @@ public class ProductScreenTests
         Directory.CreateDirectory(source);
         string item = "T" + Guid.NewGuid().ToString("N").Substring(0, 6);
         string folder = Path.Combine(Application.StartupPath, "Picture", "Test" + item);
-        string mode = ViewProduct.ModeFlag;
+        string mode = ViewProduct.ModeFlag, supplier = null;
         try
         {
             foreach (string name in new[] { item + "-a.jpg", item + "-b.jpg" })
@@ -42,6 +43,20 @@ public class ProductScreenTests
                 Assert.Equal(1, Answering(DialogResult.OK, () => Run(add, "btnSave_Click", add, EventArgs.Empty)));
 
                 Field<TextBox>(add, "txtPrd_itemNO").Text = item;
+                var pick = new Timer { Interval = 50 };
+                pick.Tick += (s, e) =>
+                {
+                    foreach (var list in Application.OpenForms.OfType<FenreRex.BaseInfo.ProviderFrm>().Where(f => f.Modal).ToArray())
+                    {
+                        supplier = Field<DataTable>(list, "dtProviderList").Rows[0]["companyName"].ToString();
+                        Run(list, "providerList_MouseDoubleClick", list, null);
+                    }
+                };
+                pick.Start();
+                Run(add, "button2_Click", add, EventArgs.Empty);
+                pick.Stop();
+                Assert.NotEmpty(supplier);
+                Assert.Equal(supplier, Field<TextBox>(add, "txtFactories1").Text);
                 foreach (string name in new[] { item + "-a.jpg", item + "-b.jpg" })
                     Field<ListBox>(add, "listBox1").Items.Add(Path.Combine(source, name));
                 Answering(DialogResult.OK, () => Run(add, "btnSave_Click", add, EventArgs.Empty));
@@ -63,6 +78,7 @@ public class ProductScreenTests
                 Assert.Equal(2, (int)row["TreeId"]);
                 Assert.Equal(item + "-a.jpg," + item + "-b.jpg", row["PictureName"]);
                 Assert.Equal("Picture\\Test" + item + item + "-a.jpg,", row["PictureName2"]);
+                Assert.Equal(supplier, FenreRex.BLL.Product.View(row["Prd_ID"].ToString()).Rows[0]["Factories1"]);
 
                 using (var edit = new Addproduct(2, Convert.ToInt32(row["Prd_ID"])))
                 {

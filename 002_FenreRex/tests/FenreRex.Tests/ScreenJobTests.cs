@@ -224,7 +224,7 @@ public class ScreenJobTests
     }
 
     [Fact]
-    public void Quotation_SavedWithItsLines_IsFoundAndReloaded_AndNeedsAnOrderNumber()
+    public void Quotation_SavedWithItsLines_IsFoundReloadedAndPreviewed_AndNeedsAnOrderNumber()
     {
         string customer = Unique("客");
         string order;
@@ -263,6 +263,19 @@ public class ScreenJobTests
                 DataTable lines = Field<DataSet>(again, "data").Tables["QuotationList"];
                 Assert.Equal(new object[] { "A1001", "A1002" }, lines.Rows.Cast<DataRow>().Select(r => r["Prd_itemNO"]).ToArray());
                 Assert.Equal(48, lines.Rows[0]["PCSPIN"]);
+
+                Run(again, "Print");
+                using (QuotePrint print = Application.OpenForms.OfType<QuotePrint>().Single())
+                {
+                    Application.DoEvents();
+                    Run(print, "btnPreview_Click", print, EventArgs.Empty);
+                }
+                using (var preview = Application.OpenForms.OfType<FenreRex.RPTFrom.RptQuoteFrm>().Single())
+                {
+                    DataTable shown = (DataTable)AllControls(preview).OfType<DataGridView>().Single().DataSource;
+                    Assert.Equal(new object[] { "A1001", "A1002" }, shown.Rows.Cast<DataRow>().Select(r => r["Prd_itemNO"]).ToArray());
+                    Assert.Contains(AllControls(preview).OfType<Label>(), l => l.Text.Contains("客户 " + customer));
+                }
             }
         }
         finally

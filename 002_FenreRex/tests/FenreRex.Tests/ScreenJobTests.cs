@@ -291,12 +291,24 @@ public class ScreenJobTests
     }
 
     [Fact]
-    public void Report_OfTheSelectedProducts_HoldsExactlyThose()
+    public void Report_OfTheSelectedProducts_HoldsExactlyThose_AndNeedsATemplate()
     {
         string ids = string.Join(",", DataBase.RunProcGetTable("GetProductState").Rows.Cast<DataRow>().Take(2).Select(r => r["Prd_ID"].ToString()));
-        using (var report = new FenreRex.RPTFrom.Thumbnails_Top("产品清单", ids))
+        using (var choice = new FenreRex.RPT.ChoiceRPT(ids))
         {
-            report.Show();
+            choice.Show();
+            Application.DoEvents();
+            var templates = Field<ListBox>(choice, "listBox1");
+            Assert.Equal("产品清单", templates.SelectedItem);
+            templates.SelectedIndex = -1;
+            Assert.Equal(1, Answering(DialogResult.OK, () => Run(choice, "btnPrint_Click", choice, EventArgs.Empty)));
+            Assert.Empty(Application.OpenForms.OfType<FenreRex.RPTFrom.Thumbnails_Top>());
+
+            templates.SelectedIndex = 0;
+            Run(choice, "btnPrint_Click", choice, EventArgs.Empty);
+        }
+        using (var report = Application.OpenForms.OfType<FenreRex.RPTFrom.Thumbnails_Top>().Single())
+        {
             Application.DoEvents();
             DataGridView grid = AllControls(report).OfType<DataGridView>().Single();
             var shown = ((DataTable)grid.DataSource).Rows.Cast<DataRow>().Select(r => r["Prd_ID"].ToString()).ToArray();

@@ -17,7 +17,7 @@ public class CatalogueTests
     [Fact]
     public void Publish_WritesTheTwoProductsAndTheirThumbnails_AndNeedsMusic()
     {
-        string tag = Guid.NewGuid().ToString("N").Substring(0, 6);
+        string tag = Unique("");
         string pictures = Path.Combine(Application.StartupPath, "Picture", "Cd" + tag);
         string output = Path.Combine(Path.GetTempPath(), "cd-" + tag);
         Directory.CreateDirectory(pictures);
@@ -48,12 +48,7 @@ public class CatalogueTests
                 Assert.Equal(1, Answering(DialogResult.Cancel, () =>
                 {
                     Run(cd, "PublishBtn_Click", cd, EventArgs.Empty);
-                    DateTime until = DateTime.Now.AddSeconds(20);
-                    while (DateTime.Now < until && !(File.Exists(done) && Field<ProgressBar>(cd, "progressBar1") is ProgressBar bar && bar.Value == 0 && bar.Maximum == 100))
-                    {
-                        Application.DoEvents();
-                        System.Threading.Thread.Sleep(50);
-                    }
+                    WaitUntil(() => File.Exists(done) && Field<ProgressBar>(cd, "progressBar1") is ProgressBar bar && bar.Value == 0 && bar.Maximum == 100, 20);
                 }));
             }
 

@@ -5,6 +5,7 @@ using System.Linq;
 using FenreRex.BLL;
 using FenreRex.DAL;
 using Xunit;
+using static ScreenTests;
 
 // The procedures of the program's database, through the program's own DAL and BLL classes and
 // the SQL Server stand-in.
@@ -12,7 +13,6 @@ using Xunit;
 
 public class DatabaseTests
 {
-    static string Unique(string prefix) => prefix + Guid.NewGuid().ToString("N").Substring(0, 8);
 
     [Fact]
     public void Operator_AddedLogsInWithItsPassword_AndItsAccountIsTaken()

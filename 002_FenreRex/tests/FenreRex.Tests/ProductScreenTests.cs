@@ -24,7 +24,7 @@ public class ProductScreenTests
     {
         string source = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"));
         Directory.CreateDirectory(source);
-        string item = "T" + Guid.NewGuid().ToString("N").Substring(0, 6);
+        string item = Unique("T");
         string folder = Path.Combine(Application.StartupPath, "Picture", "Test" + item);
         string mode = ViewProduct.ModeFlag, supplier = null;
         try
@@ -43,18 +43,11 @@ public class ProductScreenTests
                 Assert.Equal(1, Answering(DialogResult.OK, () => Run(add, "btnSave_Click", add, EventArgs.Empty)));
 
                 Field<TextBox>(add, "txtPrd_itemNO").Text = item;
-                var pick = new Timer { Interval = 50 };
-                pick.Tick += (s, e) =>
+                Answering(list =>
                 {
-                    foreach (var list in Application.OpenForms.OfType<FenreRex.BaseInfo.ProviderFrm>().Where(f => f.Modal).ToArray())
-                    {
-                        supplier = Field<DataTable>(list, "dtProviderList").Rows[0]["companyName"].ToString();
-                        Run(list, "providerList_MouseDoubleClick", list, null);
-                    }
-                };
-                pick.Start();
-                Run(add, "button2_Click", add, EventArgs.Empty);
-                pick.Stop();
+                    supplier = Field<DataTable>(list, "dtProviderList").Rows[0]["companyName"].ToString();
+                    Run(list, "providerList_MouseDoubleClick", list, null);
+                }, () => Run(add, "button2_Click", add, EventArgs.Empty));
                 Assert.NotEmpty(supplier);
                 Assert.Equal(supplier, Field<TextBox>(add, "txtFactories1").Text);
                 foreach (string name in new[] { item + "-a.jpg", item + "-b.jpg" })
@@ -119,26 +112,18 @@ public class ProductScreenTests
     [Fact]
     public void Category_AddedRenamedAndDeletedInTheProductTree()
     {
-        string name = "树类" + Guid.NewGuid().ToString("N").Substring(0, 6);
+        string name = Unique("树类");
         DataRow Row() => FenreRex.BLL.Product.BindTree2().Rows.Cast<DataRow>().SingleOrDefault(r => ((string)r["sortName"]).StartsWith(name));
         // The name dialog gets the given name and OK; the confirmation and the message get Yes.
-        void Answer(string text, string handler, ViewProduct view)
+        void Answer(string text, string handler, ViewProduct view) => Answering(f =>
         {
-            var timer = new Timer { Interval = 50 };
-            timer.Tick += (s, e) =>
+            if (f is FormCommon)
             {
-                foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f.Modal).ToArray())
-                    if (f is FormCommon)
-                    {
-                        AllControls(f).OfType<TextBox>().First().Text = text;
-                        Field<Button>(f, "OkButton").PerformClick();
-                    }
-                    else f.DialogResult = DialogResult.Yes;
-            };
-            timer.Start();
-            try { Run(view, handler, view, EventArgs.Empty); }
-            finally { timer.Stop(); }
-        }
+                AllControls(f).OfType<TextBox>().First().Text = text;
+                Field<Button>(f, "OkButton").PerformClick();
+            }
+            else f.DialogResult = DialogResult.Yes;
+        }, () => Run(view, handler, view, EventArgs.Empty));
         using (var view = new ViewProduct())
         {
             view.Show();

@@ -17,7 +17,6 @@ using static ScreenTests;
 // One test a screen's job, through the screens' own code and the SQL Server stand-in.
 public class ScreenJobTests
 {
-    static string Unique(string prefix) => prefix + Guid.NewGuid().ToString("N").Substring(0, 6);
 
     static TextBox[] Inputs(Form dialog) =>
         Field<Control>(dialog, "Fields").Controls.OfType<TextBox>().ToArray();

@@ -18,20 +18,36 @@ public class ScreenTests
     static readonly string Here = Application.StartupPath;
 
     // Answers every modal dialog the code opens with the given result while the action runs.
-    internal static int Answering(DialogResult result, Action action)
+    internal static int Answering(DialogResult result, Action action) => Answering(f => f.DialogResult = result, action);
+
+    // Hands every modal dialog the code opens to answer while the action runs; counts the dialogs.
+    internal static int Answering(Action<Form> answer, Action action)
     {
         int answered = 0;
         var timer = new Timer { Interval = 50 };
         timer.Tick += (s, e) =>
         {
             foreach (Form f in Application.OpenForms.Cast<Form>().ToArray())
-                if (f.Modal) { f.DialogResult = result; answered++; }
+                if (f.Modal) { answer(f); answered++; }
         };
         timer.Start();
         try { action(); }
         finally { timer.Stop(); }
         return answered;
     }
+
+    // Lets the program's windows work until the condition holds or the time is up.
+    internal static void WaitUntil(Func<bool> done, int seconds)
+    {
+        DateTime until = DateTime.Now.AddSeconds(seconds);
+        while (DateTime.Now < until && !done())
+        {
+            Application.DoEvents();
+            System.Threading.Thread.Sleep(50);
+        }
+    }
+
+    internal static string Unique(string prefix) => prefix + Guid.NewGuid().ToString("N").Substring(0, 6);
 
     internal static void Click(Form form, string button)
     {

@@ -105,7 +105,7 @@ public class SettingAndStartTests
     public void Containers_AreWrittenAndReadByTheirOwnSql()
     {
         var containers = new FenreRex.BLL.Container();
-        string name = "T" + Guid.NewGuid().ToString("N").Substring(0, 6);
+        string name = Unique("T");
         int id = containers.Add(new FenreRex.Model.Container { ContainerName = name, ContainerSize = "30" });
         Assert.True(id > 1);
         containers.Update(new FenreRex.Model.Container { id = id, ContainerName = name, ContainerSize = "33" });

@@ -20,7 +20,7 @@ public class WebExportTests
     [Fact]
     public void Export_OfTwoProducts_ReachesTheWebDatabaseAndTheFtpFolder_AndPicturesOnlyWritesNoRows()
     {
-        string tag = Guid.NewGuid().ToString("N").Substring(0, 6);
+        string tag = Unique("");
         string pictures = Path.Combine(Application.StartupPath, "Picture", "Web" + tag);
         string local = Path.Combine(Path.GetTempPath(), "web-" + tag), picturesOnly = local + "-pictures";
         Directory.CreateDirectory(pictures);
@@ -58,12 +58,7 @@ public class WebExportTests
                 {
                     Field<TextBox>(web, "txtFold").Text = folder;
                     Run(web, button, web, EventArgs.Empty);
-                    DateTime until = DateTime.Now.AddSeconds(60);
-                    while (DateTime.Now < until && !Field<Button>(web, "toWebSiteBtn").Enabled)
-                    {
-                        Application.DoEvents();
-                        System.Threading.Thread.Sleep(50);
-                    }
+                    WaitUntil(() => Field<Button>(web, "toWebSiteBtn").Enabled, 60);
                 }));
                 Export(picturesOnly, "button2_Click");
                 Assert.True(File.Exists(Path.Combine(picturesOnly, "Web" + tag, "w1.jpg")));
@@ -104,7 +99,7 @@ public class WebExportTests
     [Fact]
     public void CategoryCheck_ListsALocalCategoryTheWebSiteLacks_AndTheExportWaitsForIt()
     {
-        string name = "网站缺" + Guid.NewGuid().ToString("N").Substring(0, 6);
+        string name = Unique("网站缺");
         FenreRex.BLL.ProductSort.Node_Add("0", name, "Missing");
         string id = FenreRex.BLL.Product.BindTree2().Rows.Cast<DataRow>().Single(r => (string)r["sortName"] == name)["id"].ToString();
         string log = Path.Combine(Application.StartupPath, "err.txt");

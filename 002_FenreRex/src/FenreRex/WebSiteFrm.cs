@@ -1552,7 +1552,7 @@ namespace FenreRex
         private void sortCheckBtn_Click(object sender, EventArgs e)
         {
 
-            string logPath = Application.StartupPath + "\\err.txt";
+            string logPath = Path.Combine(Application.StartupPath, "err.txt");
             // The error log is emptied first, so Notepad shows only this check's results.
             if (File.Exists(logPath)) File.Delete(logPath);
 

@@ -103,8 +103,11 @@ public class WebExportTests
         FenreRex.BLL.ProductSort.Node_Add("0", name, "Missing");
         string id = FenreRex.BLL.Product.BindTree2().Rows.Cast<DataRow>().Single(r => (string)r["sortName"] == name)["id"].ToString();
         string log = Path.Combine(Application.StartupPath, "err.txt");
+        string here = Environment.CurrentDirectory;
         try
         {
+            // The program starts from its own folder, where its Notepad stand-in is.
+            Environment.CurrentDirectory = Application.StartupPath;
             Assert.True(new FenreRex.DAL.Operator("sys", "admin").login());
             using (var main = new Main())
             using (var web = new WebSiteFrm("1") { MdiParent = main })
@@ -112,9 +115,10 @@ public class WebExportTests
                 main.Show();
                 web.Show();
                 Application.DoEvents();
-                // The check then opens its log in Notepad, which is Windows' own: here that start throws.
-                try { Run(web, "sortCheckBtn_Click", web, EventArgs.Empty); } catch (TargetInvocationException) { }
+                Run(web, "sortCheckBtn_Click", web, EventArgs.Empty);
                 Assert.Contains(name + "(编号" + id + ")", File.ReadAllText(log));
+                // The check opens its log in Notepad.
+                Assert.Equal(0, Shell("timeout 30 xdotool search --sync --name 'err.txt - Notepad'"));
 
                 Field<TextBox>(web, "txtFold").Text = Path.GetTempPath();
                 Assert.Equal(1, Answering(DialogResult.OK, () => Run(web, "toWebSiteBtn_Click", web, EventArgs.Empty)));
@@ -123,8 +127,19 @@ public class WebExportTests
         }
         finally
         {
+            Environment.CurrentDirectory = here;
+            Shell("pkill -f 'notepad.exe '");
             FenreRex.BLL.ProductSort.Node_Del(id);
             File.Delete(log);
+        }
+    }
+
+    static int Shell(string command)
+    {
+        using (var process = System.Diagnostics.Process.Start(new System.Diagnostics.ProcessStartInfo("sh", "-c \"" + command + "\"") { UseShellExecute = false }))
+        {
+            process.WaitForExit();
+            return process.ExitCode;
         }
     }
 }

@@ -23,6 +23,7 @@ namespace FenreRex
         string IDS = "";   //单条数据的id
         bool bOutPutProcessing = false;
         bool bOutputtingData = false;
+        bool bOutputPicOnly = false;   //重新执行时沿用:只输出图片
         DataTable dtWebSort = null;
         #endregion
 
@@ -590,7 +591,8 @@ namespace FenreRex
                     ((Main)this.ParentForm).notifyIcon1.Visible = true;
                     ((Main)this.ParentForm).notifyIcon1.ShowBalloonTip(3000, "导数据提示", "导数据到网站速度太慢,可能原因:\r\n网络不可用,或网络连接速度太慢,或与网站服务器的连接速度太慢可能会出现此情况", ToolTipIcon.Error);
                     // After any failure the export is started again on its own, with no limit on
-                    // retries. currentRow and bOutputtingData decide where it resumes.
+                    // retries. currentRow and bOutputtingData decide where it resumes, and
+                    // bOutputPicOnly keeps a pictures-only run to pictures.
                     continueImportData();
                 }
             }
@@ -603,7 +605,7 @@ namespace FenreRex
             DirectoryInfo dir = new DirectoryInfo(txtFold.Text);
             productDelegate pds = new productDelegate(productDelegateMethod);
             pds.BeginInvoke(dir
-                , false//只输出图片
+                , bOutputPicOnly//只输出图片
                 , new AsyncCallback(productCallBack), pds);
 
         }
@@ -613,6 +615,7 @@ namespace FenreRex
             // This is set on the worker thread. WndProc and initdtProductList read it to block
             // closing and reloading while an export runs.
             bOutPutProcessing = true;
+            this.bOutputPicOnly = bOutputPicOnly;
             ProductDB outProduct = new ProductDB();
             //需要上传的ftp文件
             ftpArr.Clear();

@@ -97,6 +97,54 @@ public class WebExportTests
     }
 
     [Fact]
+    public void PicturesOnly_RestartedAfterAFailedPicture_StillWritesNoRows()
+    {
+        string tag = Unique("");
+        string pictures = Path.Combine(Application.StartupPath, "Picture", "Web" + tag), picture = Path.Combine(pictures, "w0.jpg");
+        string picturesOnly = Path.Combine(Path.GetTempPath(), "web-" + tag + "-pictures"), log = Path.Combine(Application.StartupPath, "ImportLog.txt");
+        Directory.CreateDirectory(pictures);
+        Directory.CreateDirectory(picturesOnly);
+        File.WriteAllText(picture, "not a picture yet");
+        File.Delete(log);
+        int id = FenreRex.BLL.Product.Add(new Hashtable { ["Prd_ItemNo"] = "W" + tag, ["Prd_CName"] = "网站产品", ["TreeId"] = "2",
+            ["PicturePath"] = "Picture\\Web" + tag, ["PictureName"] = "w0.jpg" });
+        try
+        {
+            Assert.True(new FenreRex.DAL.Operator("sys", "admin").login());
+            using (var main = new Main())
+            using (var web = new WebSiteFrm(id.ToString()) { MdiParent = main })
+            {
+                main.Show();
+                web.Show();
+                Application.DoEvents();
+                Assert.Equal(1, Answering(DialogResult.OK, () =>
+                {
+                    Field<TextBox>(web, "txtFold").Text = picturesOnly;
+                    Run(web, "button2_Click", web, EventArgs.Empty);
+                    // The export restarts itself after the failed picture; once the picture can be read it ends.
+                    WaitUntil(() => File.Exists(log) && File.ReadAllText(log).Contains("发生错误"), 20);
+                    using (var readable = new Bitmap(300, 200)) readable.Save(picture, System.Drawing.Imaging.ImageFormat.Jpeg);
+                    WaitUntil(() => Field<Button>(web, "toWebSiteBtn").Enabled, 30);
+                }));
+            }
+            Assert.True(File.Exists(Path.Combine(picturesOnly, "Web" + tag, "w0_small.jpg")));
+            using (var c = new SqlConnection(DataAccess.websiteConnstr))
+            using (var count = new SqlCommand("SELECT COUNT(*) FROM product WHERE number = @n", c))
+            {
+                count.Parameters.AddWithValue("@n", "W" + tag);
+                c.Open();
+                Assert.Equal(0, Convert.ToInt32(count.ExecuteScalar()));
+            }
+        }
+        finally
+        {
+            FenreRex.BLL.Product.delProduct(id.ToString());
+            Directory.Delete(pictures, true);
+            Directory.Delete(picturesOnly, true);
+        }
+    }
+
+    [Fact]
     public void CategoryCheck_ListsALocalCategoryTheWebSiteLacks_AndTheExportWaitsForIt()
     {
         string name = Unique("网站缺");

@@ -96,8 +96,9 @@ namespace FotoVision
             cell.BackColor = SystemColors.Highlight;
         }
 
-        // The first file of the comma list in PictureName, read through a stream so that the
-        // Windows path resolves here too; no picture, or an unreadable one, gives none.
+        // The first file of the comma list in PictureName, read by ImageAction.Load (through a
+        // stream, so that the Windows path resolves here too); no picture, or an unreadable one,
+        // gives none.
         Image Picture(DataRow row)
         {
             string name = row["PictureName"].ToString().Split(',')[0].Trim();
@@ -105,12 +106,9 @@ namespace FotoVision
             string file = SetInfo.PictureDir + "\\" + row["PicturePath"] + "\\" + name;
             try
             {
-                using (var stream = new MemoryStream(File.ReadAllBytes(file)))
-                {
-                    Image image = new Bitmap(Image.FromStream(stream));
-                    images.Add(image);
-                    return image;
-                }
+                Image image = Ellanor.Functions.ImageAction.Load(file);
+                images.Add(image);
+                return image;
             }
             catch (Exception e) when (e is IOException || e is ArgumentException || e is UnauthorizedAccessException)
             {

@@ -39,7 +39,8 @@ namespace Ellanor.Functions
             }
         }
 
-        static Image Load(string file)
+        /// <summary>读入图片：经流读取，文件不被占用；路径可用 "\" 分隔。</summary>
+        internal static Image Load(string file)
         {
             using (var stream = new MemoryStream(File.ReadAllBytes(file)))
                 return new Bitmap(Image.FromStream(stream));

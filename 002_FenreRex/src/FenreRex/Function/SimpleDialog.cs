@@ -39,6 +39,15 @@ namespace FenreRex.Function
             return input;
         }
 
+        /// <summary>加一段说明文字，居中，占满两列。</summary>
+        protected Label AddMessage(string text)
+        {
+            var label = new Label { Text = text, Dock = DockStyle.Fill, TextAlign = ContentAlignment.MiddleCenter };
+            Fields.Controls.Add(label, 0, 0);
+            Fields.SetColumnSpan(label, 2);
+            return label;
+        }
+
         protected TextBox AddField(string title, string value = "")
         {
             return AddField(title, new TextBox { Text = value ?? "" });

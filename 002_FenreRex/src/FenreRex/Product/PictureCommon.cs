@@ -1,5 +1,3 @@
-using System.Drawing;
-using System.Windows.Forms;
 using FenreRex.Function;
 
 namespace FenreRex.Product
@@ -11,8 +9,7 @@ namespace FenreRex.Product
     {
         public PictureCommon(string message) : base("提示")
         {
-            Fields.Controls.Add(new Label { Text = message, Dock = DockStyle.Fill, TextAlign = ContentAlignment.MiddleCenter }, 0, 0);
-            Fields.SetColumnSpan(Fields.GetControlFromPosition(0, 0), 2);
+            AddMessage(message);
         }
     }
 }

@@ -46,14 +46,8 @@ public class WebExportTests
                     return found;
                 }
             }
-            // As the program opens it: a screen of the main window (ViewProduct passes its MdiParent).
-            Assert.True(new FenreRex.DAL.Operator("sys", "admin").login());
-            using (var main = new Main())
-            using (var web = new WebSiteFrm(string.Join(",", ids)) { MdiParent = main })
+            InWebSiteFrm(string.Join(",", ids), web =>
             {
-                main.Show();
-                web.Show();
-                Application.DoEvents();
                 void Export(string folder, string button) => Assert.Equal(1, Answering(DialogResult.OK, () =>
                 {
                     Field<TextBox>(web, "txtFold").Text = folder;
@@ -65,7 +59,7 @@ public class WebExportTests
                 Assert.True(File.Exists(Path.Combine(picturesOnly, "Web" + tag, "w1_small.jpg")));
                 Assert.Empty(WebRows().Rows.Cast<DataRow>());
                 Export(local, "toWebSiteBtn_Click");
-            }
+            });
 
             DataTable rows = WebRows();
             Assert.Equal(new object[] { "W" + tag + "0", "W" + tag + "1" }, rows.Rows.Cast<DataRow>().Select(r => r["number"]).ToArray());
@@ -110,13 +104,8 @@ public class WebExportTests
             ["PicturePath"] = "Picture\\Web" + tag, ["PictureName"] = "w0.jpg" });
         try
         {
-            Assert.True(new FenreRex.DAL.Operator("sys", "admin").login());
-            using (var main = new Main())
-            using (var web = new WebSiteFrm(id.ToString()) { MdiParent = main })
+            InWebSiteFrm(id.ToString(), web =>
             {
-                main.Show();
-                web.Show();
-                Application.DoEvents();
                 Assert.Equal(1, Answering(DialogResult.OK, () =>
                 {
                     Field<TextBox>(web, "txtFold").Text = picturesOnly;
@@ -126,7 +115,7 @@ public class WebExportTests
                     using (var readable = new Bitmap(300, 200)) readable.Save(picture, System.Drawing.Imaging.ImageFormat.Jpeg);
                     WaitUntil(() => Field<Button>(web, "toWebSiteBtn").Enabled, 30);
                 }));
-            }
+            });
             Assert.True(File.Exists(Path.Combine(picturesOnly, "Web" + tag, "w0_small.jpg")));
             using (var c = new SqlConnection(DataAccess.websiteConnstr))
             using (var count = new SqlCommand("SELECT COUNT(*) FROM product WHERE number = @n", c))
@@ -156,13 +145,8 @@ public class WebExportTests
         {
             // The program starts from its own folder, where its Notepad stand-in is.
             Environment.CurrentDirectory = Application.StartupPath;
-            Assert.True(new FenreRex.DAL.Operator("sys", "admin").login());
-            using (var main = new Main())
-            using (var web = new WebSiteFrm("1") { MdiParent = main })
+            InWebSiteFrm("1", web =>
             {
-                main.Show();
-                web.Show();
-                Application.DoEvents();
                 Run(web, "sortCheckBtn_Click", web, EventArgs.Empty);
                 Assert.Contains(name + "(编号" + id + ")", File.ReadAllText(log));
                 // The check opens its log in Notepad.
@@ -171,7 +155,7 @@ public class WebExportTests
                 Field<TextBox>(web, "txtFold").Text = Path.GetTempPath();
                 Assert.Equal(1, Answering(DialogResult.OK, () => Run(web, "toWebSiteBtn_Click", web, EventArgs.Empty)));
                 Assert.True(Field<Button>(web, "toWebSiteBtn").Enabled);
-            }
+            });
         }
         finally
         {
@@ -179,6 +163,20 @@ public class WebExportTests
             Shell("pkill -f 'notepad.exe '");
             FenreRex.BLL.ProductSort.Node_Del(id);
             File.Delete(log);
+        }
+    }
+
+    // As the program opens it: logged in, a screen of the main window (ViewProduct passes its MdiParent).
+    static void InWebSiteFrm(string ids, Action<WebSiteFrm> use)
+    {
+        Assert.True(new FenreRex.DAL.Operator("sys", "admin").login());
+        using (var main = new Main())
+        using (var web = new WebSiteFrm(ids) { MdiParent = main })
+        {
+            main.Show();
+            web.Show();
+            Application.DoEvents();
+            use(web);
         }
     }
 

@@ -442,7 +442,7 @@ Partial Public Class Form1
         DeleteModify = False
         TBX_Lyric.Text = Nothing
         TBX_LyricTitle.Text = Nothing
-        CMB_PoetName.Text = "Enter a name or select"
+        CMB_PoetName.Text = "Add or select poet name"
         ShowPanelIO("AddRecord")
         Panel_AddLyric.Location = New Point(16, 40)
         Panel_AddLyric.Size = New Size(343, 406)

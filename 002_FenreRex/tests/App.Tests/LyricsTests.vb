@@ -56,6 +56,20 @@ Public Class LyricsTests
         End Using
     End Sub
 
+    ' The Add button's poet prompt counts as an empty poet.
+    <Fact>
+    Public Sub Add_WithThePoetPromptLeft_IsRefused()
+        Using data As New PlayerData, player As New PlayerForm
+            player.Run("PB_AddButton_Click")
+            player.Form.TBX_LyricTitle.Text = "No Poet"
+            player.Form.TBX_Lyric.Text = "words"
+            player.Answer(DialogResult.OK)
+            player.Run("PB_AddRecordButton_Click")
+            Assert.Equal(1, player.Answered)
+            Assert.Equal(0L, data.Scalar("SELECT COUNT(*) FROM Lyrics WHERE Title='No Poet'"))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub PoetList_HoldsEachPoetOnce_AndTitlesFollowThePoet()
         Using data As New PlayerData, player As New PlayerForm

@@ -159,9 +159,9 @@ Partial Public Class Form1
         End If
     End Sub
     Private Sub PB_Wacther_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_Wacther.Click
-        ' The mode flag is set before the tick handler is called directly, so the watcher runs
+        ' The mode flag is cleared before the tick handler is called directly, so the watcher runs
         ' once now instead of waiting for its timer.
-        MediaDisplayMode = True
+        MediaDisplayMode = False
         Timer_Watcher_Tick(sender, e)
     End Sub
     Private Sub PB_Alpha_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_Alpha.MouseEnter

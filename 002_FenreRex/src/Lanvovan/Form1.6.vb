@@ -425,7 +425,11 @@ Partial Public Class Form1
                     PB_JBPause.Image = Image.FromFile(ImageFile(PathImages & "buttons\jukebox\pause_out.jpg"))
                 Else
                 End If
+                ' PlayFile stops the file first; that stop is not the end of the track, which
+                ' goes on from where it was paused.
+                SndPlaying = False
                 SoundPlayer.PlayFile()
+                SndPlaying = True
                 PauseAni = False
             End If
         End If

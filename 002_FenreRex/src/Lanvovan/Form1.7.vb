@@ -48,10 +48,10 @@ Partial Public Class Form1
         Dim X As Single
         Dim Y As Single
 
-        RemTime = SoundPlayer.Length / 1000 / 60
-        RemLength = ((SoundPlayer.Length / 1000) - (60 * RemTime))
-        Y = (RemTime - SoundPlayer.Position / 1000 / 60)
-        X = ((SoundPlayer.Position / 1000) - (60 * Y))
+        RemTime = Int(SoundPlayer.Length / 1000 / 60)
+        RemLength = Int(SoundPlayer.Length / 1000) - (60 * RemTime)
+        Y = Int(SoundPlayer.Position / 1000 / 60)
+        X = Int(SoundPlayer.Position / 1000) - (60 * Y)
         LB_PlayingSongTitle.Text = TrackName
         ' SetPlayingFrom True means CD playback; the labels then show the CD library's own track
         ' counters and MSF strings.

@@ -567,7 +567,7 @@ Partial Public Class Form1
 
     End Sub
     Public Sub Watcher()
-
+        Static Started As Boolean
         Dim S1 As String
 
         'check if the user wants to activate watcher alerts
@@ -578,7 +578,7 @@ Partial Public Class Form1
         PB_ExitButton.Image = Image.FromFile(ImageFile(PathImages & "JPG\Watcher_ani.gif"))
 
         'Assigning a new watcher events
-        MyWatcher.Path = BT_OSPath.Text
+        MyWatcher.Path = BT_OSPath.Text.Replace("\"c, Path.DirectorySeparatorChar)
         ' The alerts are counted and stored on the form's thread, one at a time.
         MyWatcher.SynchronizingObject = Me
 
@@ -589,15 +589,18 @@ Partial Public Class Form1
         ' Size and LastWrite changes both raise Changed, so one save can produce more than one
         ' alert.
         MyWatcher.NotifyFilter = NotifyFilters.FileName Or NotifyFilters.Size Or NotifyFilters.LastWrite
-        ' Every call attaches the four handlers again, so Watcher should run once per session. A
-        ' second call would report each event twice.
+        ' The four handlers are attached by the first call only: a later call (a folder chosen,
+        ' the box checked again) watches the chosen folder without reporting each event twice.
         MyWatcher.EnableRaisingEvents = True
 
         'Watcher Listerner
-        AddHandler MyWatcher.Changed, AddressOf OnChanged
-        AddHandler MyWatcher.Created, AddressOf OnChanged
-        AddHandler MyWatcher.Deleted, AddressOf OnChanged
-        AddHandler MyWatcher.Renamed, AddressOf OnRenamed
+        If Not Started Then
+            AddHandler MyWatcher.Changed, AddressOf OnChanged
+            AddHandler MyWatcher.Created, AddressOf OnChanged
+            AddHandler MyWatcher.Deleted, AddressOf OnChanged
+            AddHandler MyWatcher.Renamed, AddressOf OnRenamed
+            Started = True
+        End If
 
         'Enable Watcher and Display Alert Timers
         Timer_Watcher.Enabled = True
@@ -668,13 +671,13 @@ Partial Public Class Form1
         Dim S1 As String
 
 
-        ' LoopCount walks up from slot 1 while WatcherEventCounter drops on each click, so the two
-        ' meet halfway. With 4 alerts, the first two clicks show slots 1 and 2, and the third
-        ' click resets and hides the panel.
+        ' LoopCount walks up from slot 1, one stored alert a click. The click after the last one
+        ' clears the alerts and hides the panel.
         LoopCount = LoopCount + 1
         If LoopCount > WatcherEventCounter Then
             ' Resetting to 0 makes the next round start again at slot 1.
             LoopCount = 0
+            WatcherEventCounter = 0
             Panel_IO.Visible = False
             Exit Sub
         Else
@@ -697,11 +700,7 @@ Partial Public Class Form1
         LB_AlertTime.Text = V1
         LB_AlertFullPath.Text = V2
 
-        WatcherEventCounter = WatcherEventCounter - 1
-        If WatcherEventCounter < 0 Then
-            WatcherEventCounter = 0
-        End If
-        BT_Alerts.Text = "Alerts " & WatcherEventCounter.ToString
+        BT_Alerts.Text = "Alerts " & (WatcherEventCounter - LoopCount).ToString
         S1 = PathSound & "App\ding.wav"
         PlaySound(S1, 1)
     End Sub
@@ -783,16 +782,16 @@ Partial Public Class Form1
         Else
             BT_OSPath.Text = GetPath
         End If
+        Watcher()
     End Sub
     Private Sub CB_Watcher_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CB_Watcher.Click
 
         GB_WatcherSetup.Visible = CB_Watcher.Checked
 
-        ' Unchecking stops both events and the alert timer. Checking only resumes events and does
-        ' not restart the timer.
+        ' Unchecking stops both events and the alert timer. Checking starts the watcher on the
+        ' chosen folder.
         If CB_Watcher.Checked Then
-            MyWatcher.EnableRaisingEvents = True
-            PB_ExitButton.Image = Image.FromFile(ImageFile(PathImages & "JPG\Watcher_ani.gif"))
+            Watcher()
         Else
             MyWatcher.EnableRaisingEvents = False
             PB_ExitButton.Image = Image.FromFile(ImageFile(PathImages & "JPG\exit_out.jpg"))

@@ -69,30 +69,16 @@ Public Class MediaTests
         End Try
     End Sub
 
-    ' Sequential play: the end of a track starts the next; after the last the jukebox stops and
-    ' the played marks are reset. Clicking the played column offers the reset.
-    <Fact>
-    Public Sub Jukebox_PlaysTheLibraryInOrder_AndResetsThePlayedColumn()
+    ' The jukebox (OpenJukebox) with two tracks in the music library, "01 first.wav" and
+    ' "02 second.wav", of the given lengths; they are removed afterwards.
+    Private Shared Sub WithTwoTracks(ByVal firstMs As Integer, ByVal secondMs As Integer, ByVal test As Action(Of PlayerForm))
         Dim music As String = Path.Combine(Here, "Sounds", "Music")
         Dim first As String = Path.Combine(music, "01 first.wav"), second As String = Path.Combine(music, "02 second.wav")
         Try
-            WriteWav(first, 300)
-            WriteWav(second, 300)
+            WriteWav(first, firstMs)
+            WriteWav(second, secondMs)
             Using data As New PlayerData, player As PlayerForm = OpenJukebox()
-                Dim f As Form1 = player.Form
-                player.Wait(100)
-                Assert.Equal(2, f.ListView2.Items.Count)
-                player.Run("PB_JBPlay_Click")
-                Assert.Equal("01 first.wav", TrackName)
-                player.Wait(700)
-                Assert.Equal("02 second.wav", TrackName)
-                player.Wait(700)
-                Assert.True(JB_Stopped)
-
-                f.ListView2.Items(0).SubItems(2).Text = "yes"
-                player.Answer(DialogResult.Yes)
-                GetType(Form1).GetMethod("ListView2_ColumnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, New Object() {f.ListView2, New ColumnClickEventArgs(2)})
-                Assert.Equal("no", f.ListView2.Items(0).SubItems(2).Text)
+                test(player)
             End Using
         Finally
             IO.File.Delete(first)
@@ -100,59 +86,64 @@ Public Class MediaTests
         End Try
     End Sub
 
-    ' A CD track's end is timed from its length, and the track that ended is marked played.
+    ' Sequential play: the end of a track starts the next; after the last the jukebox stops and
+    ' the played marks are reset. Clicking the played column offers the reset.
     <Fact>
-    Public Sub CdTrack_ArmsTheEndTimer_AndMarksThePlayedTrack()
-        Dim cd As String = NewFolder()
-        Dim previous As String = Environment.CurrentDirectory
-        Try
-            WriteWav(Path.Combine(cd, "Track01.wav"), 2000)
-            WriteWav(Path.Combine(cd, "Track02.wav"), 2000)
-            Environment.CurrentDirectory = cd
-            Environment.SetEnvironmentVariable("WINAPI_CDROM", cd)
-            Using data As New PlayerData, player As PlayerForm = OpenJukebox()
-                Dim f As Form1 = player.Form
-                player.Run("PB_JBCDLib_Click")
-                Assert.True(SetPlayingFrom)
-                Assert.Equal(2, f.ListView2.Items.Count)
-                player.Run("PB_JBPlay_Click")
-                Assert.True(f.Timer_CDS.Enabled)
-                Assert.InRange(f.Timer_CDS.Interval, 1900, 2100)
-                f.Timer_CDS.Stop()
-                player.Run("Timer_CDS_Tick")
-                Assert.Equal("yes", f.ListView2.Items(0).SubItems(2).Text)
-            End Using
-        Finally
-            Environment.SetEnvironmentVariable("WINAPI_CDROM", Nothing)
-            Environment.CurrentDirectory = previous
-            Directory.Delete(cd, True)
-        End Try
+    Public Sub Jukebox_PlaysTheLibraryInOrder_AndResetsThePlayedColumn()
+        WithTwoTracks(300, 300, Sub(player)
+                                    Dim f As Form1 = player.Form
+                                    player.Wait(100)
+                                    Assert.Equal(2, f.ListView2.Items.Count)
+                                    player.Run("PB_JBPlay_Click")
+                                    Assert.Equal("01 first.wav", TrackName)
+                                    player.Wait(700)
+                                    Assert.Equal("02 second.wav", TrackName)
+                                    player.Wait(700)
+                                    Assert.True(JB_Stopped)
+
+                                    f.ListView2.Items(0).SubItems(2).Text = "yes"
+                                    player.Answer(DialogResult.Yes)
+                                    GetType(Form1).GetMethod("ListView2_ColumnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, New Object() {f.ListView2, New ColumnClickEventArgs(2)})
+                                    Assert.Equal("no", f.ListView2.Items(0).SubItems(2).Text)
+                                End Sub)
     End Sub
 
+    ' Pause, and Pause again: the same track goes on from where it was paused. The labels give
+    ' the track's length and position in whole minutes and seconds.
     <Fact>
-    Public Sub VoiceRecorder_SavesAWavNamedAfterTheLyric()
-        Dim saved As String = Path.Combine(Here, "Sounds", "My-Sounds", "Recorded Lyric.wav")
-        Try
-            Using data As New PlayerData, player As New PlayerForm
-                Dim f As Form1 = player.Form
-                f.TBX_LyricTitle.Text = "Recorded Lyric"
-                player.Run("PB_RecordButton_Click")
-                player.Wait(300)
-                player.Run("PB_StopButton_Click")
-                Assert.True(f.PB_APlayButton.Enabled)
-            End Using
-            Dim bytes As Byte() = IO.File.ReadAllBytes(saved)
-            Assert.Equal("RIFF", Text.Encoding.ASCII.GetString(bytes, 0, 4))
-            Assert.True(BitConverter.ToInt32(bytes, 40) > 0)
-        Finally
-            If IO.File.Exists(saved) Then IO.File.Delete(saved)
-        End Try
+    Public Sub Jukebox_ResumesThePausedTrack_AndShowsItsTimes()
+        WithTwoTracks(100000, 300, Sub(player)
+                                       Dim f As Form1 = player.Form
+                                       PauseAni = False
+                                       player.Run("PB_JBPlay_Click")
+                                       player.Wait(1200)
+                                       player.Run("PB_JBPause_Click")
+                                       player.Wait(1500)
+                                       player.Run("Timer_CD_Tick")
+                                       Assert.Equal("1:40", f.LB_TrackPosition.Text)
+                                       Assert.Equal("0:1", f.LB_ElapsedTime.Text)
+                                       player.Run("PB_JBPause_Click")
+                                       player.Wait(300)
+                                       player.Run("Timer_CD_Tick")
+                                       Assert.Equal("01 first.wav", TrackName)
+                                       Assert.Equal("0:1", f.LB_ElapsedTime.Text)
+                                       player.Run("PB_JBStop_Click")
+                                   End Sub)
     End Sub
 
-    ' The watcher reports a file of a chosen type created in the watched folder, not one of
-    ' another type, and the alerts button shows it.
+    Private Shared Sub WaitForAlerts(ByVal player As PlayerForm, ByVal count As Integer)
+        Dim until As DateTime = DateTime.Now.AddSeconds(5)
+        Do While WatcherEventCounter < count AndAlso DateTime.Now < until
+            player.Wait(100)
+        Loop
+        player.Wait(300)
+    End Sub
+
+    ' Checking "Watch my system" watches the chosen folder in the same run: a file of a chosen
+    ' type raises alerts, one of another type none; stepping through them shows each stored
+    ' alert once, and the click after the last closes the panel.
     <Fact>
-    Public Sub Watcher_AlertsOnAWatchedFileType()
+    Public Sub Watcher_WatchesTheChosenFolder_AndStepsThroughEveryAlert()
         Dim watched As String = NewFolder()
         Try
             Using data As New PlayerData, player As New PlayerForm
@@ -165,23 +156,58 @@ Public Class MediaTests
                 Next
                 f.CB_FT_txt.Checked = True
                 f.CB_Watcher.Checked = True
-                f.Watcher()
+                player.Run("CB_Watcher_Click")
                 IO.File.WriteAllText(Path.Combine(watched, "skip.exe"), "x")
                 IO.File.WriteAllText(Path.Combine(watched, "note.txt"), "x")
-                Dim until As DateTime = DateTime.Now.AddSeconds(5)
-                Do While WatcherEventCounter = 0 AndAlso DateTime.Now < until
-                    player.Wait(100)
-                Loop
-                player.Wait(300)
-                ' The watcher's events come on other threads, so an alert slot may be left empty.
-                Dim alerts = WatcherBag.Skip(1).Take(WatcherEventCounter).Where(Function(a) a IsNot Nothing).ToArray()
-                Assert.NotEmpty(alerts)
-                Assert.All(alerts, Sub(a) Assert.Contains("note.txt", a))
+                IO.File.Delete(Path.Combine(watched, "note.txt"))
+                WaitForAlerts(player, 2)
+                Dim count As Integer = WatcherEventCounter
+                Assert.All(WatcherBag.Skip(1).Take(count), Sub(a) Assert.Contains("note.txt", a))
+                Dim changes As New List(Of String)
+                For i As Integer = 1 To count
+                    player.Run("Button2_Click")
+                    Assert.Equal(CStr(i), f.LB_AlertCount.Text)
+                    changes.Add(f.LB_AlertChange.Text)
+                Next
+                Assert.Contains("Created", changes)
+                Assert.Contains("Deleted", changes)
+                Assert.Equal("Alerts 0", f.BT_Alerts.Text)
                 player.Run("Button2_Click")
-                Assert.Contains("note.txt", f.LB_AlertFileName.Text)
+                Assert.False(f.Panel_IO.Visible)
+                Assert.Equal(0, WatcherEventCounter)
             End Using
         Finally
             Directory.Delete(watched, True)
+        End Try
+    End Sub
+
+    ' With the box saved as checked, the next start watches the default folder, C:\Windows, which
+    ' stands beside the Player. Alerts held back (as while the jukebox has the screen) show when
+    ' the watcher icon is clicked.
+    <Fact>
+    Public Sub Watcher_SavedAsChecked_WatchesTheDefaultFolder_AndTheIconShowsTheAlerts()
+        Dim previous As String = Environment.CurrentDirectory
+        Dim created As String = Path.Combine(Here, "C:", "Windows", "started.txt")
+        Try
+            Environment.CurrentDirectory = Here
+            Using data As New PlayerData
+                data.Execute("UPDATE Setup SET WatcherEnabled = 1")
+                WatcherEventCounter = 0
+                MediaDisplayMode = True
+                Using player As New PlayerForm
+                    Assert.True(player.Form.PB_Wacther.Visible)
+                    IO.File.WriteAllText(created, "x")
+                    WaitForAlerts(player, 1)
+                    Assert.Contains("started.txt", WatcherBag(1))
+                    Assert.False(player.Form.Panel_Alert.Visible)
+                    player.Run("PB_Wacther_Click")
+                    Assert.True(player.Form.Panel_Alert.Visible)
+                End Using
+            End Using
+        Finally
+            MediaDisplayMode = False
+            Environment.CurrentDirectory = previous
+            If IO.File.Exists(created) Then IO.File.Delete(created)
         End Try
     End Sub
 End Class

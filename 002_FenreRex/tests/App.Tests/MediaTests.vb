@@ -108,6 +108,55 @@ Public Class MediaTests
                                 End Sub)
     End Sub
 
+    ' A CD track's end is timed from its length, and the track that ended is marked played.
+    <Fact>
+    Public Sub CdTrack_ArmsTheEndTimer_AndMarksThePlayedTrack()
+        Dim cd As String = NewFolder()
+        Dim previous As String = Environment.CurrentDirectory
+        Try
+            WriteWav(Path.Combine(cd, "Track01.wav"), 2000)
+            WriteWav(Path.Combine(cd, "Track02.wav"), 2000)
+            Environment.CurrentDirectory = cd
+            Environment.SetEnvironmentVariable("WINAPI_CDROM", cd)
+            Using data As New PlayerData, player As PlayerForm = OpenJukebox()
+                Dim f As Form1 = player.Form
+                player.Run("PB_JBCDLib_Click")
+                Assert.True(SetPlayingFrom)
+                Assert.Equal(2, f.ListView2.Items.Count)
+                player.Run("PB_JBPlay_Click")
+                Assert.True(f.Timer_CDS.Enabled)
+                Assert.InRange(f.Timer_CDS.Interval, 1900, 2100)
+                f.Timer_CDS.Stop()
+                player.Run("Timer_CDS_Tick")
+                Assert.Equal("yes", f.ListView2.Items(0).SubItems(2).Text)
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("WINAPI_CDROM", Nothing)
+            Environment.CurrentDirectory = previous
+            Directory.Delete(cd, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub VoiceRecorder_SavesAWavNamedAfterTheLyric()
+        Dim saved As String = Path.Combine(Here, "Sounds", "My-Sounds", "Recorded Lyric.wav")
+        Try
+            Using data As New PlayerData, player As New PlayerForm
+                Dim f As Form1 = player.Form
+                f.TBX_LyricTitle.Text = "Recorded Lyric"
+                player.Run("PB_RecordButton_Click")
+                player.Wait(300)
+                player.Run("PB_StopButton_Click")
+                Assert.True(f.PB_APlayButton.Enabled)
+            End Using
+            Dim bytes As Byte() = IO.File.ReadAllBytes(saved)
+            Assert.Equal("RIFF", Text.Encoding.ASCII.GetString(bytes, 0, 4))
+            Assert.True(BitConverter.ToInt32(bytes, 40) > 0)
+        Finally
+            If IO.File.Exists(saved) Then IO.File.Delete(saved)
+        End Try
+    End Sub
+
     ' Pause, and Pause again: the same track goes on from where it was paused. The labels give
     ' the track's length and position in whole minutes and seconds.
     <Fact>

@@ -102,8 +102,8 @@ DELIMITER ;
 CREATE TABLE CustomerSort (id INT AUTO_INCREMENT PRIMARY KEY, pid INT NOT NULL DEFAULT 0, sortName VARCHAR(50) NOT NULL);
 CREATE TABLE ProviderSort (id INT AUTO_INCREMENT PRIMARY KEY, pid INT NOT NULL DEFAULT 0, sortName VARCHAR(50) NOT NULL);
 CREATE TABLE Customers (
-    Id INT AUTO_INCREMENT PRIMARY KEY, intno VARCHAR(20) NOT NULL DEFAULT '', CustomerSid INT NOT NULL DEFAULT 0,
-    CompanyName VARCHAR(100) NOT NULL, tel VARCHAR(50) NOT NULL DEFAULT '', fax VARCHAR(50) NOT NULL DEFAULT '',
+    Id INT AUTO_INCREMENT PRIMARY KEY, intno VARCHAR(20) NOT NULL DEFAULT '', CompanyName VARCHAR(100) NOT NULL,
+    CustomerSid INT NOT NULL DEFAULT 0, tel VARCHAR(50) NOT NULL DEFAULT '', fax VARCHAR(50) NOT NULL DEFAULT '',
     mobile VARCHAR(50) NOT NULL DEFAULT '', linkman VARCHAR(50) NOT NULL DEFAULT '', email VARCHAR(50) NOT NULL DEFAULT '',
     addr VARCHAR(50) NOT NULL DEFAULT '', bankname VARCHAR(50) NOT NULL DEFAULT '', bankAccount VARCHAR(50) NOT NULL DEFAULT '',
     taxNo VARCHAR(50) NOT NULL DEFAULT '', webUrl VARCHAR(100) NOT NULL DEFAULT '', nation VARCHAR(200) NOT NULL DEFAULT '',
@@ -1006,6 +1006,6 @@ INSERT INTO Customers (intno, CustomerSid, CompanyName, tel, linkman, nation, mo
 INSERT INTO Products (Prd_ItemNo, barcode, Prd_CName, Prd_EName, TreeId, CField1, Prd_Ctn, Prd_Inner, Box_l, Box_w, Box_h, Price1, Price2, ProviderId, InDate, SHDate) VALUES
 ('A1001', 'A1001', '回力小汽车', 'Pull-back car', 2, '车', '48', '12', 60.0, 40.0, 50.0, 1.2500, 1.1000, 1, NOW(), NOW()),
 ('A1002', 'A1002', '布娃娃', 'Rag doll', 3, '娃娃', '24', '6', 55.0, 45.0, 60.0, 2.8000, 2.5000, 1, NOW(), NOW());
-INSERT INTO Expressions (ExpressionName, Expression) VALUES ('标准外箱', 'L*W*H/1000000');
+INSERT INTO Expressions (ExpressionName, Expression) VALUES ('标准外箱', '长*宽*高/1000000');
 INSERT INTO ZXL (ExpressionName, zxl, zxlParam) VALUES ('标准外箱', 1, 1.0), ('标准外箱', 12, 0.95), ('标准外箱', 48, 0.9);
 INSERT INTO Container (ContainerName, ContainerSize) VALUES ('20GP', '28'), ('40GP', '58'), ('40HQ', '68');

@@ -124,31 +124,65 @@ public class ScreenJobTests
         }
     }
 
+    // The detail form shown as the supplier list shows it (modal): a duplicate name is refused and
+    // the form stays open with what was typed; a new name is saved. The saved supplier shows its
+    // category by name, and the list titles its name column.
     [Fact]
-    public void Supplier_AddedInItsDetailForm_InACategoryOfItsOwn()
+    public void Supplier_AddedInItsDetailForm_AfterADuplicateNameIsRefused_AndListedAndShownByName()
     {
         var sort = new ProviderSort(0, Unique("厂类"));
         Assert.True(sort.Add());
         string name = Unique("厂");
         try
         {
+            int id;
             using (var detail = new ProviderDetailFrm())
             {
                 detail.editstatus = EditStatus.AddNew;
-                detail.Show();
                 TextBox[] boxes = Inputs(detail);
-                boxes[2].Text = name;
                 typeof(PartyDetail).GetField("sortId", BindingFlags.Instance | BindingFlags.NonPublic).SetValue(detail, sort.id);
-                detail.AcceptButton.PerformClick();
-                Assert.Equal(DialogResult.OK, detail.DialogResult);
-                var saved = new Provider(detail.ID);
-                saved.GetModel();
-                Assert.Equal(name, saved.CompanyName);
-                Assert.Equal(sort.id, saved.ProviderSid);
-                Assert.True(ProviderSort.HasCompanyInSort(sort.id));
-                Provider.Delete(detail.ID);
+                int tries = 0;
+                bool busy = false;
+                DialogResult result = DialogResult.None;
+                Answering(f =>
+                {
+                    if (f != detail) { f.DialogResult = DialogResult.OK; return; }
+                    if (busy) return;
+                    busy = true;
+                    detail.BeginInvoke(new Action(() =>
+                    {
+                        if (tries++ == 0) boxes[2].Text = "澄海宏达塑料厂";
+                        else { Assert.Equal("澄海宏达塑料厂", boxes[2].Text); boxes[2].Text = name; }
+                        detail.AcceptButton.PerformClick();
+                        busy = false;
+                    }));
+                }, () => result = detail.ShowDialog());
+                Assert.Equal(2, tries);
+                Assert.Equal(DialogResult.OK, result);
+                id = detail.ID;
             }
-            Assert.Contains(ProviderSort.GetList().Rows.Cast<DataRow>(), r => (int)r["id"] == sort.id);
+            var saved = new Provider(id);
+            saved.GetModel();
+            Assert.Equal(name, saved.CompanyName);
+            Assert.Equal(sort.id, saved.ProviderSid);
+            Assert.True(ProviderSort.HasCompanyInSort(sort.id));
+            using (var shown = new ProviderDetailFrm { ID = id, editstatus = EditStatus.Modify })
+            {
+                shown.Show();
+                Application.DoEvents();
+                Assert.Equal(sort.sortName, ((TextBox)typeof(PartyDetail).GetField("sortName", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(shown)).Text);
+            }
+            using (var list = new ProviderFrm())
+            {
+                list.Show();
+                Application.DoEvents();
+                Run(list, "BindList");
+                DataGridView grid = Field<DataGridView>(list, "providerList");
+                Assert.False(grid.Columns[0].Visible);
+                Assert.Equal("CompanyName", grid.Columns[2].DataPropertyName);
+                Assert.Equal("名称", grid.Columns[2].HeaderText);
+            }
+            Provider.Delete(id);
         }
         finally
         {
@@ -219,6 +253,27 @@ public class ScreenJobTests
         finally
         {
             expressions.Delete(name);
+        }
+    }
+
+    // The seed formula 标准外箱 chosen for a new product of 60 x 40 x 50 gives its box volume.
+    [Fact]
+    public void SeedFormula_GivesTheBoxVolumeOfANewProduct()
+    {
+        using (var add = new FenreRex.Product.Addproduct(1, 0))
+        {
+            add.Show();
+            Application.DoEvents();
+            Field<TextBox>(add, "txtPrd_cp_l").Text = "60";
+            Field<TextBox>(add, "txtPrd_cp_w").Text = "40";
+            Field<TextBox>(add, "txtPrd_cp_h").Text = "50";
+            Answering(f =>
+            {
+                if (!(f is FenreRex.Product.ExpressionCommon)) { f.DialogResult = DialogResult.OK; return; }
+                Field<ListView>(f, "choices").Items.Cast<ListViewItem>().Single(i => i.Text == "标准外箱").Selected = true;
+                ((Button)f.AcceptButton).PerformClick();
+            }, () => Run(add, "button6_Click", add, EventArgs.Empty));
+            Assert.Equal("0.12", Field<TextBox>(add, "txtBoxSize").Text);
         }
     }
 

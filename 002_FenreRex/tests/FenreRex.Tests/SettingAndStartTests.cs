@@ -32,6 +32,8 @@ public class SettingAndStartTests
             }
             Assert.Equal("Data Source=127.0.0.1,1433;Initial Catalog=FenreRex;User ID=sa;Password=standin",
                 ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None).AppSettings.Settings["ConnStr"].Value);
+            // In force in the same run: the login that follows reads it.
+            Assert.Equal("Data Source=127.0.0.1,1433;Initial Catalog=FenreRex;User ID=sa;Password=standin", Ellanor.Functions.SqlHelper.GetConnStr());
         }
         finally
         {
@@ -75,7 +77,7 @@ public class SettingAndStartTests
     }
 
     [Fact]
-    public void DisplayModeAndPictureFolder_AreWrittenToProductSet()
+    public void DisplayModeAndPictureFolder_AreWrittenToProductSet_AndTheFolderDialogCloses()
     {
         string file = Path.Combine(Application.StartupPath, "XMLConfig", "ProductSet.xml");
         string before = File.ReadAllText(file);
@@ -90,6 +92,13 @@ public class SettingAndStartTests
                 Fields(dir).Controls.OfType<CheckBox>().Single().Checked = false;
                 Fields(dir).Controls.OfType<TextBox>().Single().Text = folder;
                 Answering(DialogResult.OK, () => dir.AcceptButton.PerformClick());
+                Assert.True(dir.IsDisposed);
+            }
+            using (var dir = new PictureDir())
+            {
+                dir.Show();
+                Field<Button>(dir, "CancelButton2").PerformClick();
+                Assert.True(dir.IsDisposed);
             }
             var xml = new XmlControl(Application.StartupPath + "//XMLConfig//ProductSet.xml");
             Assert.Equal("0", xml.read("Product", "ViewType", "value"));

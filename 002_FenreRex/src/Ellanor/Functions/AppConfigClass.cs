@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Configuration;
+using System.Reflection;
 
 
 namespace Ellanor.Functions
@@ -103,7 +104,15 @@ namespace Ellanor.Functions
             //保存对配置文件所作的更改   
 
 
-            if (RefreshSection) ConfigurationManager.RefreshSection("appSettings");
+            if (RefreshSection)
+            {
+                ConfigurationManager.RefreshSection("appSettings");
+                // Mono's RefreshSection keeps the settings already read (its configuration system, the
+                // client one or System.Web's once that is loaded, holds them): a new client
+                // configuration system reads the file again.
+                FieldInfo system = typeof(ConfigurationManager).GetField("configSystem", BindingFlags.NonPublic | BindingFlags.Static);
+                system?.SetValue(null, Activator.CreateInstance(typeof(ConfigurationManager).Assembly.GetType("System.Configuration.ClientConfigurationSystem"), true));
+            }
             //强制重新载入配置文件的AppSetting配置节   
         }  
 

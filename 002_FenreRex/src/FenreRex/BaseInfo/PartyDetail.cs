@@ -1,4 +1,5 @@
 using System;
+using System.Data;
 using System.Reflection;
 using System.Windows.Forms;
 using FenreRex.Function;
@@ -72,7 +73,8 @@ namespace FenreRex.BaseInfo
             type.GetMethod("GetModel").Invoke(party, null);
             for (int i = 0; i < boxes.Length; i++) boxes[i].Text = Convert.ToString(Member(party, FieldTitles[i, 0]));
             sortId = (int)Member(party, sortProperty);
-            sortName.Text = sortId.ToString();
+            DataRow[] sort = ((DataTable)Type.GetType(type.FullName + "Sort").GetMethod("GetList").Invoke(null, null)).Select("id = " + sortId);
+            sortName.Text = sort.Length > 0 ? sort[0]["sortName"].ToString() : "";
         }
 
         void PickSort()

@@ -167,9 +167,6 @@ namespace FenreRex.BaseInfo
             BindTree();
 
             BindList();
-            // Runs after BindList because the columns are generated from the bound table.
-            providerList.Columns[0].Visible = false;
-            providerList.Columns[2].HeaderText = "名称";
         }
 
         private void ProviderAdd_Click(object sender, EventArgs e)
@@ -227,6 +224,9 @@ namespace FenreRex.BaseInfo
             // Asks for page 1 with a page size of 1000000, so one call returns every matching row.
             dtProviderList = FenreRex.DAL.Provider.GetList(1,1000000, filter,sort).List;
             providerList.DataSource = dtProviderList;
+            // After each binding, because the columns are generated anew from the bound table.
+            providerList.Columns[0].Visible = false;
+            providerList.Columns[2].HeaderText = "名称";
         }
 
         private void updateBtn_Click(object sender, EventArgs e)

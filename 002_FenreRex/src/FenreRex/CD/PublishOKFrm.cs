@@ -1,17 +1,15 @@
-using System.Diagnostics;
 using System.Windows.Forms;
 using FenreRex.Function;
 
 namespace FenreRex.CD
 {
-    /// <summary>发布完成：显示光盘目录所在的文件夹，可直接打开。</summary>
+    /// <summary>发布完成：显示光盘目录所在的文件夹。</summary>
     public class PublishOKFrm : SimpleDialog
     {
         public PublishOKFrm(string publishPath) : base("发布完成")
         {
             AddMessage("产品目录已发布到:\n" + publishPath);
-            OkButton.Text = "打开文件夹";
-            OkButton.Click += (s, e) => Process.Start(new ProcessStartInfo(publishPath) { UseShellExecute = true });
+            OkButton.Visible = false;
             CancelButton2.Text = "关闭";
         }
     }

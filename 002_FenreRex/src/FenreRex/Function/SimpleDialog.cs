@@ -9,8 +9,36 @@ namespace FenreRex.Function
     public class SimpleDialog : Form
     {
         protected readonly TableLayoutPanel Fields = new TableLayoutPanel { Dock = DockStyle.Fill, ColumnCount = 2, AutoScroll = true, Padding = new Padding(8) };
-        protected readonly Button OkButton = new Button { Text = "确定", DialogResult = DialogResult.OK };
+        protected readonly Button OkButton = new OkButtonType { Text = "确定", DialogResult = DialogResult.OK };
         protected readonly Button CancelButton2 = new Button { Text = "取消", DialogResult = DialogResult.Cancel };
+        bool refused;
+
+        /// <summary>
+        /// 确定按钮的 Click 处理里设为 None 即不接受输入：对话框不关，输入的内容留着。
+        /// </summary>
+        public new DialogResult DialogResult
+        {
+            get { return base.DialogResult; }
+            set { refused = value == DialogResult.None; base.DialogResult = value; }
+        }
+
+        /// <summary>
+        /// 确定按钮：先运行它的 Click 处理，处理没有拒绝时才把按钮的 DialogResult 交给对话框。
+        /// （Mono 下按钮先设了 OK，处理里弹出过提示框后，再设 None 已留不住对话框。）
+        /// </summary>
+        class OkButtonType : Button
+        {
+            protected override void OnClick(System.EventArgs e)
+            {
+                var dialog = (SimpleDialog)FindForm();
+                DialogResult result = DialogResult;
+                DialogResult = DialogResult.None;
+                dialog.refused = false;
+                base.OnClick(e);
+                DialogResult = result;
+                if (result != DialogResult.None && !dialog.refused && dialog.DialogResult == DialogResult.None) dialog.DialogResult = result;
+            }
+        }
 
         public SimpleDialog(string title)
         {

@@ -40,7 +40,6 @@ namespace FenreRex.BaseInfo
                     Enumerable.Range(0, boxes.Length).Select(i => new SqlParameter("@" + FieldTitles[i, 0], boxes[i].Text.Trim())).ToArray());
                 MessageBox.Show("已保存", "提示");
             };
-            CancelButton2.Click += (s, e) => Close();
         }
     }
 

@@ -25,6 +25,7 @@ namespace FenreRex.Function
         /// <summary>
         /// 确定按钮：先运行它的 Click 处理，处理没有拒绝时才把按钮的 DialogResult 交给对话框。
         /// （Mono 下按钮先设了 OK，处理里弹出过提示框后，再设 None 已留不住对话框。）
+        /// 对话框作为 MDI 子窗口（非模式）打开时，DialogResult 关不了它，于是关掉它。
         /// </summary>
         class OkButtonType : Button
         {
@@ -36,7 +37,9 @@ namespace FenreRex.Function
                 dialog.refused = false;
                 base.OnClick(e);
                 DialogResult = result;
-                if (result != DialogResult.None && !dialog.refused && dialog.DialogResult == DialogResult.None) dialog.DialogResult = result;
+                if (result == DialogResult.None || dialog.refused) return;
+                if (dialog.DialogResult == DialogResult.None) dialog.DialogResult = result;
+                if (!dialog.Modal) dialog.Close();
             }
         }
 
@@ -56,6 +59,7 @@ namespace FenreRex.Function
             Controls.Add(buttons);
             AcceptButton = OkButton;
             CancelButton = CancelButton2;
+            CancelButton2.Click += (s, e) => { if (!Modal) Close(); };
         }
 
         /// <summary>加一行：标题和输入框（或其它控件）。</summary>

@@ -200,10 +200,7 @@ namespace FenreRex.Setting
                 }
                 xml.write("Product", "Dir", "value", useServer.Checked ? "Server" : folder.Text.Trim());
                 MessageBox.Show("重新启动程序后生效。", "提示");
-                Close();
             };
-            // Main 把它作为 MDI 子窗口打开，DialogResult 关不了它。
-            CancelButton2.Click += (s, e) => Close();
         }
     }
 

@@ -1003,7 +1003,7 @@ INSERT INTO Provider (intno, ProviderSid, CompanyName, tel, linkman, addr) VALUE
 ('P001', 1, '澄海宏达塑料厂', '0754-8511111', '陈先生', '澄海'), ('P002', 2, '汕头美印包装厂', '0754-8522222', '林小姐', '汕头');
 INSERT INTO Customers (intno, CustomerSid, CompanyName, tel, linkman, nation, moneyType) VALUES
 ('C001', 2, 'Sunny Toys Ltd.', '+44 20 7946 0000', 'Mr. Green', 'UK', 'USD');
-INSERT INTO Products (Prd_ItemNo, barcode, Prd_CName, Prd_EName, TreeId, CField1, Prd_Ctn, Prd_Inner, Box_l, Box_w, Box_h, Price1, Price2, ProviderId, InDate, SHDate) VALUES
+INSERT INTO Products (Prd_ItemNo, barcode, Prd_CName, Prd_EName, TreeId, CField1, Prd_Ctn, Prd_Inner, Prd_l, Prd_w, Prd_h, Price1, Price2, ProviderId, InDate, SHDate) VALUES
 ('A1001', 'A1001', '回力小汽车', 'Pull-back car', 2, '车', '48', '12', 60.0, 40.0, 50.0, 1.2500, 1.1000, 1, NOW(), NOW()),
 ('A1002', 'A1002', '布娃娃', 'Rag doll', 3, '娃娃', '24', '6', 55.0, 45.0, 60.0, 2.8000, 2.5000, 1, NOW(), NOW());
 INSERT INTO Expressions (ExpressionName, Expression) VALUES ('标准外箱', '长*宽*高/1000000');

@@ -57,7 +57,8 @@ namespace FotoVision
         public void ClearThumbnails()
         {
             selected = null;
-            thumbnails.Controls.Clear();
+            // Disposed with their picture boxes, so that no box is left holding an image disposed below.
+            while (thumbnails.Controls.Count > 0) thumbnails.Controls[0].Dispose();
             photo.Image = null;
             foreach (Image i in images) i.Dispose();
             images.Clear();

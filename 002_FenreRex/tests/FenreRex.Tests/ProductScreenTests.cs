@@ -43,6 +43,9 @@ public class ProductScreenTests
                 Assert.Equal(1, Answering(DialogResult.OK, () => Run(add, "btnSave_Click", add, EventArgs.Empty)));
 
                 Field<TextBox>(add, "txtPrd_itemNO").Text = item;
+                // The outer box (外盒) and the inner box (内盒) as the form groups them.
+                foreach (var (name, value) in new[] { ("txtPrd_l", "60"), ("txtPrd_w", "40"), ("txtPrd_h", "50"), ("txtBox_l", "20"), ("txtBox_w", "15"), ("txtBox_h", "10") })
+                    Field<TextBox>(add, name).Text = value;
                 Answering(list =>
                 {
                     supplier = Field<DataTable>(list, "dtProviderList").Rows[0]["companyName"].ToString();
@@ -93,7 +96,16 @@ public class ProductScreenTests
                 Assert.Equal(FotoVision.PhotosMode.PhotoShow, pane.Mode);
                 Assert.Same(cell.Controls.OfType<PictureBox>().Single().Image, Field<PictureBox>(pane, "photo").Image);
                 Run(view, "tsbRecordMode_Click", view, EventArgs.Empty);
-                Assert.True(Field<DataGridView>(view, "dataGridView1").Visible);
+                var grid = Field<DataGridView>(view, "dataGridView1");
+                Assert.True(grid.Visible);
+                decimal Under(string title) => Convert.ToDecimal(grid.Rows[0].Cells[grid.Columns.Cast<DataGridViewColumn>().Single(c => c.HeaderText == title).Index].Value);
+                Assert.Equal(new[] { 60m, 40m, 50m }, new[] { Under("外箱长"), Under("外箱宽"), Under("外箱高") });
+                // Back to thumbnails: the old picture box goes with its image, a new one shows the picture.
+                PictureBox shown = cell.Controls.OfType<PictureBox>().Single();
+                Run(view, "tsbPictrueMode_Click", view, EventArgs.Empty);
+                Assert.True(shown.IsDisposed);
+                Assert.Equal(new Size(40, 30), Field<FlowLayoutPanel>(pane, "thumbnails").Controls.Cast<Panel>().Single().Controls.OfType<PictureBox>().Single().Image.Size);
+                Run(view, "tsbRecordMode_Click", view, EventArgs.Empty);
 
                 Answering(DialogResult.OK, () => Run(view, "DeleteProduct", row["Prd_ID"].ToString()));
                 Assert.Empty(Field<DataTable>(view, "dser").Rows.Cast<DataRow>());

@@ -187,6 +187,8 @@ Partial Public Class Form1
                     Exit Function
                 End If
                 Dim CDFiles As String() = Directory.GetFiles(audioCD.devicesSelectedCDDrive.ToString)
+                ' In track order, as the disc lists them, like the library's files.
+                Array.Sort(CDFiles)
                 Dim x As Integer = 0
                 Dim y As Integer = 0
                 strFullPathName = Nothing
@@ -283,27 +285,30 @@ Partial Public Class Form1
                     audioCD.cmdStopCD()
                     audioCD.tracksSetTrackWithPlay = audioCD.tracksGetTheTotalNumberOfTracks
             End Select
-            ' Every CD shift ends in play, including First, which only seeked to the start.
-            audioCD.cmdPlayCD()
+            ' Every CD shift ends in play, including First, which only seeked to the start: the
+            ' engine plays the disc's new track, names it and arms its own end (Timer_CDS).
+            Timer_CDS.Stop()
+            JB_PlayingIndex = audioCD.tracksGetTheCurrentTrackNumber - 1
+            JukeBoxEngine(True)
         Else
-            ' Static, so the list position survives between calls and is shared by the First,
-            ' Previous, Next and Last buttons. It is kept apart from the CD track number.
-            Static ShiftIndex As Integer = 0
+            ' The 0-based row to play, from the playing track's 1-based JB_PlayingIndex; the
+            ' engine's sequential step adds the 1 back.
+            Dim ShiftIndex As Integer = JB_PlayingIndex - 1
 
             Select Case GetShiftState
 
                 Case 1
                     ShiftIndex = 0
                 Case 2
-                    ' Previous stops at 0, so from 1 it goes to 0.
+                    ' Previous stops at the first row (0).
                     ShiftIndex -= 1
                     If ShiftIndex < 1 Then ShiftIndex = 0
                 Case 3
                     ShiftIndex += 1
 
 
-                    ' Next wraps to 1 past the end, with a thud sound. It counts only checked rows
-                    ' when any are checked, e.g. with five rows, index 5 becomes 6 and then 1.
+                    ' Next wraps past the last row to the first, with a thud sound. It counts only
+                    ' checked rows when any are checked.
                     If ListView2.CheckedItems.Count > 0 Then
                         If ShiftIndex > ListView2.CheckedItems.Count Then
                             ShiftIndex = 1
@@ -311,8 +316,8 @@ Partial Public Class Form1
                         End If
                     End If
 
-                    If ShiftIndex > ListView2.Items.Count Then
-                        ShiftIndex = 1
+                    If ShiftIndex >= ListView2.Items.Count Then
+                        ShiftIndex = 0
                         PlaySound(PathSound & "App\thud1.wav", 1)
                     End If
 

@@ -195,7 +195,7 @@ Partial Public Class Form1
                 If SelectedTrackCount = 0 Then
                     JB_PlayingIndex = JB_PlayingIndex + 1
                     ' Past the last row, sequential play stops, rewinds to 0 and marks every row's
-                    ' column 2 as not played.
+                    ' column 2 as not played; the buttons are left as Stop leaves them.
                     If JB_PlayingIndex > RecordCount Then
                         JB_PlayingIndex = 0
                         JB_Stopped = True
@@ -204,6 +204,7 @@ Partial Public Class Form1
                             ListView2.Items(IndxX).SubItems(2).ForeColor = Color.SlateBlue
                             ListView2.Items(IndxX).SubItems(2).Text = "no"
                         Next
+                        PB_JBStop_Click(PB_JBStop, EventArgs.Empty)
                         Exit Sub
                     End If
                 End If

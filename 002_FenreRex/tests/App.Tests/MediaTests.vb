@@ -100,12 +100,33 @@ Public Class MediaTests
                                     Assert.Equal("02 second.wav", TrackName)
                                     player.Wait(700)
                                     Assert.True(JB_Stopped)
+                                    ' Play after the end starts the list over.
+                                    Assert.True(f.PB_JBPlay.Enabled)
+                                    player.Run("PB_JBPlay_Click")
+                                    Assert.Equal("01 first.wav", TrackName)
+                                    player.Run("PB_JBStop_Click")
 
                                     f.ListView2.Items(0).SubItems(2).Text = "yes"
                                     player.Answer(DialogResult.Yes)
                                     GetType(Form1).GetMethod("ListView2_ColumnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, New Object() {f.ListView2, New ColumnClickEventArgs(2)})
                                     Assert.Equal("no", f.ListView2.Items(0).SubItems(2).Text)
                                 End Sub)
+    End Sub
+
+    ' Next and Previous step from the playing track: after the first track has ended by itself,
+    ' Next from the last wraps to the first, Previous stops there, Next goes on to the second.
+    <Fact>
+    Public Sub Jukebox_NextAndPrevious_StepFromThePlayingTrack()
+        WithTwoTracks(400, 100000, Sub(player)
+                                       player.Run("PB_JBPlay_Click")
+                                       player.Wait(900)
+                                       Assert.Equal("02 second.wav", TrackName)
+                                       For Each stepTo As String() In {New String() {"PB_JBNext_Click", "01 first.wav"}, New String() {"PB_JBPrevious_Click", "01 first.wav"}, New String() {"PB_JBNext_Click", "02 second.wav"}}
+                                           player.Run(stepTo(0))
+                                           Assert.Equal(stepTo(1), TrackName)
+                                       Next
+                                       player.Run("PB_JBStop_Click")
+                                   End Sub)
     End Sub
 
     ' A CD track's end is timed from its length, and the track that ended is marked played.
@@ -115,7 +136,7 @@ Public Class MediaTests
         Dim previous As String = Environment.CurrentDirectory
         Try
             WriteWav(Path.Combine(cd, "Track01.wav"), 2000)
-            WriteWav(Path.Combine(cd, "Track02.wav"), 2000)
+            WriteWav(Path.Combine(cd, "Track02.wav"), 3000)
             Environment.CurrentDirectory = cd
             Environment.SetEnvironmentVariable("WINAPI_CDROM", cd)
             Using data As New PlayerData, player As PlayerForm = OpenJukebox()
@@ -129,6 +150,14 @@ Public Class MediaTests
                 f.Timer_CDS.Stop()
                 player.Run("Timer_CDS_Tick")
                 Assert.Equal("yes", f.ListView2.Items(0).SubItems(2).Text)
+                ' Previous and Next name the disc's new track and time its own end.
+                player.Run("PB_JBPrevious_Click")
+                Assert.Equal("1:Track01.wav", TrackName)
+                Assert.InRange(f.Timer_CDS.Interval, 1900, 2100)
+                player.Run("PB_JBNext_Click")
+                Assert.Equal("2:Track02.wav", TrackName)
+                Assert.InRange(f.Timer_CDS.Interval, 2900, 3100)
+                Assert.True(f.Timer_CDS.Enabled)
             End Using
         Finally
             Environment.SetEnvironmentVariable("WINAPI_CDROM", Nothing)

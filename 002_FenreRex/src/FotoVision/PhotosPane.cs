@@ -62,6 +62,8 @@ namespace FotoVision
             photo.Image = null;
             foreach (Image i in images) i.Dispose();
             images.Clear();
+            // Thumbnails filled in next are shown, not left behind the emptied picture.
+            Mode = PhotosMode.Thumbnails;
         }
 
         public void UpdateThumbnails(string albumName, DataTable products)

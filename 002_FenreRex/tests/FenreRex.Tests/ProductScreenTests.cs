@@ -100,10 +100,12 @@ public class ProductScreenTests
                 Assert.True(grid.Visible);
                 decimal Under(string title) => Convert.ToDecimal(grid.Rows[0].Cells[grid.Columns.Cast<DataGridViewColumn>().Single(c => c.HeaderText == title).Index].Value);
                 Assert.Equal(new[] { 60m, 40m, 50m }, new[] { Under("外箱长"), Under("外箱宽"), Under("外箱高") });
-                // Back to thumbnails: the old picture box goes with its image, a new one shows the picture.
+                // Back to thumbnails, in thumbnails mode: the old picture box goes with its image, a new one shows the picture.
                 PictureBox shown = cell.Controls.OfType<PictureBox>().Single();
                 Run(view, "tsbPictrueMode_Click", view, EventArgs.Empty);
                 Assert.True(shown.IsDisposed);
+                Assert.Equal(FotoVision.PhotosMode.Thumbnails, pane.Mode);
+                Assert.True(Field<FlowLayoutPanel>(pane, "thumbnails").Visible);
                 Assert.Equal(new Size(40, 30), Field<FlowLayoutPanel>(pane, "thumbnails").Controls.Cast<Panel>().Single().Controls.OfType<PictureBox>().Single().Image.Size);
                 Run(view, "tsbRecordMode_Click", view, EventArgs.Empty);
 

@@ -397,7 +397,8 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' In CD mode the disc is paused and resumed together with Timer3 and Timer_CD. In library mode
+    ''' In CD mode the disc is paused and resumed together with Timer3 and Timer_CD, and the track's
+    ''' end timer Timer_CDS stops with it and resumes for the rest of the track. In library mode
     ''' a click pauses only while a sound is playing and not already paused, and every other click
     ''' resumes with PlayFile. PauseAni records the paused state, and the hover handler relies on it
     ''' to keep the animated image.
@@ -411,10 +412,13 @@ Partial Public Class Form1
                 PB_JBPause.Image = Image.FromFile(ImageFile(PathImages & "buttons\jukebox\pause_out.jpg"))
                 PauseAni = False
                 audioCD.cmdPlayCD()
+                Timer_CDS.Interval = Math.Max(1, MSFMilliseconds(audioCD.tracksCurrentTrackLengthInMSF) - MSFMilliseconds(audioCD.tracksCurrentTrackPositionInMSF))
+                Timer_CDS.Start()
             Else
                 Me.Timer3.Enabled = False
                 Me.Timer3.Stop()
                 Timer_CD.Enabled = False
+                Timer_CDS.Stop()
                 audioCD.cmdPauseCD()
                 PB_JBPause.Image = Image.FromFile(ImageFile(PathImages & "buttons\jukebox\pause_ani.gif"))
                 PauseAni = True
@@ -440,6 +444,11 @@ Partial Public Class Form1
         End If
 
     End Sub
+
+    ' An "mm:ss:ff" string in milliseconds, read at the fixed positions JukeBoxEngine reads.
+    Private Function MSFMilliseconds(ByVal msf As String) As Integer
+        Return CInt(CLng(Microsoft.VisualBasic.Left(msf, 2)) * 60 * 1000 + CLng(Microsoft.VisualBasic.Mid(msf, 4, 2)) * 1000 + CLng(Microsoft.VisualBasic.Mid(msf, 7, 2)))
+    End Function
 
     Private Sub PB_JBPlay_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_JBPlay.MouseEnter
         PB_JBPlay.Image = Image.FromFile(ImageFile(PathImages & "Buttons\JukeBox\Play_over.jpg"))

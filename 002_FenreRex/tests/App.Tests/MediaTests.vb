@@ -158,6 +158,14 @@ Public Class MediaTests
                 Assert.Equal("2:Track02.wav", TrackName)
                 Assert.InRange(f.Timer_CDS.Interval, 2900, 3100)
                 Assert.True(f.Timer_CDS.Enabled)
+                ' Pause holds the track's end; Pause again times only the rest of the track.
+                PauseAni = False
+                player.Wait(1200)
+                player.Run("PB_JBPause_Click")
+                Assert.False(f.Timer_CDS.Enabled)
+                player.Run("PB_JBPause_Click")
+                Assert.True(f.Timer_CDS.Enabled)
+                Assert.InRange(f.Timer_CDS.Interval, 1, 2500)
             End Using
         Finally
             Environment.SetEnvironmentVariable("WINAPI_CDROM", Nothing)

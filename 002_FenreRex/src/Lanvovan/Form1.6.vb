@@ -445,7 +445,8 @@ Partial Public Class Form1
 
     End Sub
 
-    ' An "mm:ss:ff" string in milliseconds, read at the fixed positions JukeBoxEngine reads.
+    ' An "mm:ss:ff" string in milliseconds, for the CD track's end timer. Reads fixed positions, so
+    ' the format must stay two digits per field: "03:25:40" gives 180000 + 25000 + 40 = 205040 ms.
     Private Function MSFMilliseconds(ByVal msf As String) As Integer
         Return CInt(CLng(Microsoft.VisualBasic.Left(msf, 2)) * 60 * 1000 + CLng(Microsoft.VisualBasic.Mid(msf, 4, 2)) * 1000 + CLng(Microsoft.VisualBasic.Mid(msf, 7, 2)))
     End Function

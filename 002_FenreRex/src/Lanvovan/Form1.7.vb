@@ -166,9 +166,6 @@ Partial Public Class Form1
         Dim AllIndex As Integer = 0
         Dim UserIndex As Integer = 0
         Dim Pext As String
-        Dim MinuteX As Long
-        Dim SecndX As Long
-        Dim TotalMiliSeconds As Long
 
         DateTobePlayed = True
         RecordCount = ListView2.Items.Count
@@ -241,13 +238,7 @@ Partial Public Class Form1
             audioCD.tracksSetTrackWithPlay = JB_PlayingIndex
 
             If audioCD.tracksCurrentTrackLengthInMSF.ToString <> "" Then
-                ' Reads fixed positions of an "mm:ss:ff" string, so the format must stay two
-                ' digits per field: "03:25:40" gives 180000 + 25000 + 40 = 205040 ms.
-                MinuteX = CLng(Microsoft.VisualBasic.Left(audioCD.tracksCurrentTrackLengthInMSF.ToString, 2)) * 60 * 1000
-                SecndX = CLng(Microsoft.VisualBasic.Mid(audioCD.tracksCurrentTrackLengthInMSF.ToString, 4, 2)) * 1000
-                TotalMiliSeconds = CLng(Microsoft.VisualBasic.Mid(audioCD.tracksCurrentTrackLengthInMSF.ToString, 7, 2))
-
-                Dim IntervalTm As Integer = CInt(MinuteX + SecndX + TotalMiliSeconds)
+                Dim IntervalTm As Integer = MSFMilliseconds(audioCD.tracksCurrentTrackLengthInMSF.ToString)
 
                 ' The one-shot Timer_CDS fires when this track should end, and its Tick starts the
                 ' next track.

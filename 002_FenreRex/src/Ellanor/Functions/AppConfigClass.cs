@@ -44,7 +44,7 @@ namespace Ellanor.Functions
             //将新的连接字符串添加到配置文件中。   
             myConfig.Save(ConfigurationSaveMode.Modified);
             //保存对配置文件所作的更改   
-            ConfigurationManager.RefreshSection("ConnectionStrings");
+            ConfigurationManager.RefreshSection("connectionStrings");
             //强制重新载入配置文件的ConnectionStrings配置节  
         }
 
@@ -92,7 +92,7 @@ namespace Ellanor.Functions
             Configuration myConfig = ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None);
             //打开可执行的配置文件*.exe.config   
 
-            if (isModified)         //如果已经存在  
+            if (isModified || myConfig.AppSettings.Settings[newKey] != null)         //如果已经存在  
             {
                 // Removing first matters: Settings.Add on an existing key appends the new value
                 // after a comma instead of replacing it.

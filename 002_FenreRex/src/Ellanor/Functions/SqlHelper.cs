@@ -58,10 +58,17 @@ namespace Ellanor.Functions
         {
             var command = CreateCommand(connStr, procName);
             command.Connection.Open();
-            int affected = command.ExecuteNonQuery();
-            // Closing returns the connection to the pool; output parameter values stay readable on
-            // the command's parameters afterwards.
-            command.Connection.Close();
+            int affected;
+            try
+            {
+                affected = command.ExecuteNonQuery();
+            }
+            finally
+            {
+                // Closing returns the connection to the pool; output parameter values stay readable on
+                // the command's parameters afterwards.
+                command.Connection.Close();
+            }
             return affected;
         }
 
@@ -69,8 +76,15 @@ namespace Ellanor.Functions
         {
             var command = CreateCommand(connStr, procName, paras);
             command.Connection.Open();
-            int affected = command.ExecuteNonQuery();
-            command.Connection.Close();
+            int affected;
+            try
+            {
+                affected = command.ExecuteNonQuery();
+            }
+            finally
+            {
+                command.Connection.Close();
+            }
             return affected;
         }
 
@@ -78,16 +92,32 @@ namespace Ellanor.Functions
         {
             var command = CreateCommand(connStr, procName);
             command.Connection.Open();
-            // CloseConnection ties the connection's life to the reader, so the caller must close
-            // or dispose the reader to release it.
-            return command.ExecuteReader(CommandBehavior.CloseConnection);
+            try
+            {
+                // CloseConnection ties the connection's life to the reader, so the caller must close
+                // or dispose the reader to release it.
+                return command.ExecuteReader(CommandBehavior.CloseConnection);
+            }
+            catch
+            {
+                command.Connection.Close();
+                throw;
+            }
         }
 
         public static SqlDataReader ExecuteReader(string connStr, string procName, SqlParameter[] paras)
         {
             var command = CreateCommand(connStr, procName, paras);
             command.Connection.Open();
-            return command.ExecuteReader(CommandBehavior.CloseConnection);
+            try
+            {
+                return command.ExecuteReader(CommandBehavior.CloseConnection);
+            }
+            catch
+            {
+                command.Connection.Close();
+                throw;
+            }
         }
 
         public static object ExecuteScalar(string connStr, string procName)
@@ -96,8 +126,15 @@ namespace Ellanor.Functions
             command.Connection.Open();
             // Null when the procedure returns no rows, DBNull.Value when the first cell is SQL
             // NULL.
-            object result = command.ExecuteScalar();
-            command.Connection.Close();
+            object result;
+            try
+            {
+                result = command.ExecuteScalar();
+            }
+            finally
+            {
+                command.Connection.Close();
+            }
             return result;
         }
 
@@ -105,8 +142,15 @@ namespace Ellanor.Functions
         {
             var command = CreateCommand(connStr, procName, paras);
             command.Connection.Open();
-            object result = command.ExecuteScalar();
-            command.Connection.Close();
+            object result;
+            try
+            {
+                result = command.ExecuteScalar();
+            }
+            finally
+            {
+                command.Connection.Close();
+            }
             return result;
         }
 
@@ -246,7 +290,7 @@ namespace Ellanor.Functions
 
         public static SqlParameter CmdCreateParam(string paramName, SqlDbType type, int size, byte scale, out SqlParameter param)
         {
-            param = new SqlParameter(paramName, type);
+            param = new SqlParameter(paramName, type, size);
             param.Scale = scale;
             param.Direction = ParameterDirection.Output;
             return param;

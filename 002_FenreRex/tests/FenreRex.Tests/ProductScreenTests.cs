@@ -73,7 +73,7 @@ public class ProductScreenTests
                 Assert.Equal("测试车", row["Prd_CName"]);
                 Assert.Equal(2, (int)row["TreeId"]);
                 Assert.Equal(item + "-a.jpg," + item + "-b.jpg", row["PictureName"]);
-                Assert.Equal("Picture\\Test" + item + item + "-a.jpg,", row["PictureName2"]);
+                Assert.Equal("Picture\\Test" + item + item + "-a.jpg", row["PictureName2"]);
                 Assert.Equal(supplier, FenreRex.BLL.Product.View(row["Prd_ID"].ToString()).Rows[0]["Factories1"]);
 
                 using (var edit = new Addproduct(2, Convert.ToInt32(row["Prd_ID"])))

@@ -42,11 +42,11 @@ namespace FenreRex.BLL
         /// <summary>
         /// Extra column list for the paged query: every column plus PictureName2, which is
         /// PicturePath joined to the first entry of PictureName. When PictureName has no comma the
-        /// whole name is used. Otherwise the substring length is the comma's position, so the comma
-        /// is kept: "a.jpg,b.jpg" gives "a.jpg,". The quotes are doubled inside this C# string, so
-        /// it must stay in that form wherever it is placed.
+        /// whole name is used. Otherwise the substring length is one less than the comma's position,
+        /// so the comma is left out: "a.jpg,b.jpg" gives "a.jpg". The quotes are doubled inside this
+        /// C# string, so it must stay in that form wherever it is placed.
         /// </summary>
-        static public string Colums = "*,PicturePath+''''+substring(PictureName,1,case when CHARINDEX('','',PictureName)<1 then Len(PictureName) when CHARINDEX('','',PictureName)>0 then CHARINDEX('','',PictureName)end) as PictureName2";
+        static public string Colums = "*,PicturePath+''''+substring(PictureName,1,case when CHARINDEX('','',PictureName)<1 then Len(PictureName) when CHARINDEX('','',PictureName)>0 then CHARINDEX('','',PictureName)-1 end) as PictureName2";
         #region 查询方法
         /// <summary>
         /// 分页查询

@@ -126,7 +126,7 @@ public class ScreenJobTests
 
     // The detail form shown as the supplier list shows it (modal): a duplicate name is refused and
     // the form stays open with what was typed; a new name is saved. The saved supplier shows its
-    // category by name, and the list titles its name column.
+    // category by name, the list titles its name column, and its delete takes the row picked in the sorted list.
     [Fact]
     public void Supplier_AddedInItsDetailForm_AfterADuplicateNameIsRefused_AndListedAndShownByName()
     {
@@ -181,6 +181,11 @@ public class ScreenJobTests
                 Assert.False(grid.Columns[0].Visible);
                 Assert.Equal("CompanyName", grid.Columns[2].DataPropertyName);
                 Assert.Equal("名称", grid.Columns[2].HeaderText);
+                // Sorted newest first, the supplier just added is the grid's first row but not the table's.
+                grid.Sort(grid.Columns[0], System.ComponentModel.ListSortDirection.Descending);
+                grid.CurrentCell = grid.Rows[0].Cells[2];
+                Answering(DialogResult.Yes, () => Run(list, "deleteBtn_Click", list, EventArgs.Empty));
+                Assert.False(Provider.isExistName(0, name));
             }
             Provider.Delete(id);
         }

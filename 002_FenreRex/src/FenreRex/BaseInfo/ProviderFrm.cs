@@ -237,9 +237,7 @@ namespace FenreRex.BaseInfo
                 return;
             }
             ProviderDetailFrm pdForm = new ProviderDetailFrm();
-            // The grid row index is used as a row index into dtProviderList, so both must keep the
-            // same row order.
-            pdForm.ID = (int)dtProviderList.Rows[providerList.SelectedRows[0].Index]["id"];
+            pdForm.ID = (int)((DataRowView)providerList.SelectedRows[0].DataBoundItem)["id"];
             pdForm.editstatus = EditStatus.Modify;
             pdForm.ShowDialog(this);
             BindList();
@@ -256,7 +254,7 @@ namespace FenreRex.BaseInfo
                 confirmForm = MessageBox.Show("您确定要删除吗?", "提示", MessageBoxButtons.YesNo);
                 if (confirmForm == DialogResult.Yes)
                 {
-                    FenreRex.DAL.Provider.Delete((int)dtProviderList.Rows[providerList.CurrentCell.RowIndex]["id"]);
+                    FenreRex.DAL.Provider.Delete((int)((DataRowView)providerList.CurrentCell.OwningRow.DataBoundItem)["id"]);
                     BindList();
                 }
             }
@@ -274,7 +272,7 @@ namespace FenreRex.BaseInfo
             if (providerList.CurrentCell != null)
             {
                 ProviderDetailFrm pdForm = new ProviderDetailFrm();
-                pdForm.ID = (int)dtProviderList.Rows[providerList.CurrentCell.RowIndex]["id"];
+                pdForm.ID = (int)((DataRowView)providerList.CurrentCell.OwningRow.DataBoundItem)["id"];
                 pdForm.enabledInput(false);
                 pdForm.ShowDialog();
                 BindList();
@@ -284,8 +282,8 @@ namespace FenreRex.BaseInfo
             {
                 if (providerList.CurrentCell != null)
             {
-                    selectProviderId= (int)dtProviderList.Rows[providerList.CurrentCell.RowIndex]["id"];
-                    selectProviderName = dtProviderList.Rows[providerList.CurrentCell.RowIndex]["companyName"].ToString();
+                    selectProviderId= (int)((DataRowView)providerList.CurrentCell.OwningRow.DataBoundItem)["id"];
+                    selectProviderName = ((DataRowView)providerList.CurrentCell.OwningRow.DataBoundItem)["companyName"].ToString();
                     // Setting DialogResult closes the form when it was shown with ShowDialog, so
                     // the caller reads selectProviderId and selectProviderName afterwards.
                     this.DialogResult = DialogResult.OK;
@@ -331,7 +329,7 @@ namespace FenreRex.BaseInfo
                 default:
                     break;
             }
-            return (int)dtProviderList.Rows[providerList.SelectedRows[0].Index]["id"];
+            return (int)((DataRowView)providerList.SelectedRows[0].DataBoundItem)["id"];
 
         }
 

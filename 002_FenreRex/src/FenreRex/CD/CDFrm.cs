@@ -121,7 +121,7 @@ namespace FenreRex.CD
             {
                 // AcceptChanges right after Delete detaches the row at once. Rows.Count then
                 // drops, and the empty check in PublishBtn_Click sees the real count.
-                dtMusic.Rows[e.RowIndex].Delete();
+                ((DataRowView)grdMusic.Rows[e.RowIndex].DataBoundItem).Row.Delete();
                 dtMusic.AcceptChanges();
             }
         }
@@ -1962,7 +1962,7 @@ namespace FenreRex.CD
         {
             if (IsANonHeaderButtonCell(e))
             {
-                dtCoIntroduce.Rows[e.RowIndex].Delete();
+                ((DataRowView)grdCoIntroduce.Rows[e.RowIndex].DataBoundItem).Row.Delete();
                 dtCoIntroduce.AcceptChanges();
             }
         }

@@ -96,6 +96,7 @@ namespace FenreRex.Function
 				_contractDa.DeleteCommand.Transaction = transaction;
 				_contractDa.UpdateCommand.Transaction = transaction;
 				_contractDa.InsertCommand.Transaction = transaction;
+				_contractDa.AcceptChangesDuringUpdate = false;
   
 				_contractDa.Update(ds.Tables["QuotationList"].Select("","",DataViewRowState.ModifiedCurrent));
  
@@ -105,6 +106,7 @@ namespace FenreRex.Function
   
   
 				transaction.Commit();
+				ds.Tables["QuotationList"].AcceptChanges();
 			}
 			catch(Exception ex)
 			{

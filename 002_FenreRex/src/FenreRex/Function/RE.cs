@@ -20,9 +20,9 @@ namespace FenreRex.Function
         public string FilenameNOex(string strText)
         {
             string strName = "";
-            // Matches the first segment after a backslash, up to its first dot. C:\dir\photo.jpg
+            // Matches the last segment (after the last backslash, or the whole string), up to its first dot. C:\dir\photo.jpg
             // gives photo, and no match gives an empty string.
-            string RegexString = @"(?<=\\)[^\\]*?(?=\.)";
+            string RegexString = @"(?<=^|\\)[^\\]*?(?=\.[^\\]*$)";
 
             strName = Regex.Match(strText, RegexString).ToString();
             return strName;

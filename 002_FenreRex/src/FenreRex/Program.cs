@@ -13,9 +13,15 @@ namespace FenreRex
         [STAThread]
         static void Main()
         {
-            // The updater runs as a separate process; an exception from starting it is not caught
-            // here and ends Main.
-            Process.Start("autoupdate.exe");//运行在线更新程序
+            // The updater runs as a separate process; an exception from starting it is caught
+            // here so that startup continues.
+            try
+            {
+                Process.Start("autoupdate.exe");//运行在线更新程序
+            }
+            catch (Exception)
+            {
+            }
             Application.EnableVisualStyles();
             Application.SetCompatibleTextRenderingDefault(false);
             //=========判断能否使用=============

@@ -86,7 +86,7 @@ namespace FenreRex
                     insert("root");
                 }
             }
-            else//其他节点
+            else if (selectnode != null)//其他节点
             {
                 contextAddSub();
             }
@@ -96,7 +96,7 @@ namespace FenreRex
         {
 
             list = new ArrayList();
-            if (isselected == true)
+            if (isselected == true && selectnode != null)
             {
                 // The list collects the selected node's descendants first and adds the node itself
                 // last, so rows are deleted children before parent. Only rows that appear in the
@@ -118,7 +118,7 @@ namespace FenreRex
 
         private void menuEdit_Click(object sender, EventArgs e)
         {
-            if (isselected == true)
+            if (isselected == true && selectnode != null)
             {
                 FormCommon frmcommon = new FormCommon();
                 DialogResult result = frmcommon.ShowDialog();
@@ -186,6 +186,7 @@ namespace FenreRex
             }
             catch(Exception err)
             {
+                con.Close();
                 MessageBox.Show(err.Message);
             }
         }

@@ -229,11 +229,13 @@ namespace FenreRex
                 {
                     Result = BLL.Product.delProduct(((Button)sender).Name);
                 }
-                catch
+                catch (Exception ex)
                 {
+                    MessageBox.Show(ex.Message);
+                    return;
                 }
-                // A nonzero result counts as success. A failed delete leaves Result at 0 and no
-                // message is shown. Picture files below are still removed in both cases.
+                // A nonzero result counts as success. A delete that throws shows its error and
+                // returns, so the picture files below are kept.
                 if (Result != 0)
                 {
                     MessageBox.Show("删除成功");
@@ -294,8 +296,8 @@ namespace FenreRex
 
         #region 从第二种列表中删除产品
         /// <summary>
-        /// This is the same removal as DeleteProduct but without the confirmation or message box.
-        /// Bulk deletes call it once per product.
+        /// This is the same removal as DeleteProduct but without the confirmation or success message.
+        /// A failed delete shows its error and is passed on to the caller. Bulk deletes call it once per product.
         /// </summary>
         private void BathDelProduct(string id)
         {
@@ -307,8 +309,10 @@ namespace FenreRex
             {
                 Result = BLL.Product.delProduct(id);
             }
-            catch
+            catch (Exception ex)
             {
+                MessageBox.Show(ex.Message);
+                throw;
             }
             
             // Files are removed only when exactly one picture row came back. Names are split on
@@ -353,11 +357,13 @@ namespace FenreRex
                 {
                     Result = BLL.Product.delProduct(id);
                 }
-                catch
+                catch (Exception ex)
                 {
+                    MessageBox.Show(ex.Message);
+                    return;
                 }
                 // The list is reloaded only on success, so a failed delete leaves the current page
-                // as it was.
+                // as it was, and a delete that throws keeps the picture files below.
                 if (Result != 0)
                 {
                     MessageBox.Show("删除成功");
@@ -755,6 +761,7 @@ namespace FenreRex
                         catch (Exception ex)
                         {
                             string aa = ex.Message;
+                            MessageBox.Show(aa);
                             // If the database update fails, the copied file is deleted again, so
                             // the disk does not keep a picture with no record.
                             File.Delete(savePath);
@@ -2494,7 +2501,7 @@ namespace FenreRex
 
                     // Every file needs a selected node that is not the root. Otherwise each file
                     // in turn shows the message and is skipped.
-                    if (isselected && selectnode.Name != "分类")
+                    if (isselected && selectnode.Name != "Categories")
                     {
                         // In the linear tree the folder and the stored path use the category id
                         // from the node Tag.

@@ -25,7 +25,7 @@ namespace FenreRex.controls
         public new bool ProcessRightKey(Keys keyData)
         {
             Keys key = (keyData & Keys.KeyCode);
-            if (key == Keys.Enter)
+            if (key == Keys.Enter && this.CurrentCell != null)
             {
                 // In a one-row grid, Enter on the last column wraps back to that row's first cell.
                 if (this.CurrentCell.ColumnIndex == this.ColumnCount - 1 && this.RowCount == 1)

@@ -29,7 +29,7 @@ namespace FotoVision
 				{
 					return "";
 				}
-				fs = new System.IO.FileStream(filePath, System.IO.FileMode.Open);
+				fs = new System.IO.FileStream(filePath, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read);
 				md5 = new MD5CryptoServiceProvider();
 				byte[] MD5_Result = md5.ComputeHash(fs);
 				// The 16-byte MD5 digest becomes 24 Base64 characters.

@@ -760,8 +760,7 @@ namespace FenreRex
                         }
                         catch (Exception ex)
                         {
-                            string aa = ex.Message;
-                            MessageBox.Show(aa);
+                            MessageBox.Show(ex.Message);
                             // If the database update fails, the copied file is deleted again, so
                             // the disk does not keep a picture with no record.
                             File.Delete(savePath);

@@ -77,8 +77,8 @@ namespace Ellanor.Functions
         {
             //记录该AppSetting是否已经存在   
             bool isModified = false;
-            // Existence is judged from the settings loaded in memory, which can lag the file until
-            // the section is refreshed.
+            // The settings loaded in memory can lag the file until the section is refreshed, so the
+            // file's own settings are checked below as well.
             foreach (string key in ConfigurationManager.AppSettings)
             {
                 if (key == newKey)

@@ -282,8 +282,9 @@ namespace FenreRex.BaseInfo
             {
                 if (providerList.CurrentCell != null)
             {
-                    selectProviderId= (int)((DataRowView)providerList.CurrentCell.OwningRow.DataBoundItem)["id"];
-                    selectProviderName = ((DataRowView)providerList.CurrentCell.OwningRow.DataBoundItem)["companyName"].ToString();
+                    DataRowView picked = (DataRowView)providerList.CurrentCell.OwningRow.DataBoundItem;
+                    selectProviderId= (int)picked["id"];
+                    selectProviderName = picked["companyName"].ToString();
                     // Setting DialogResult closes the form when it was shown with ShowDialog, so
                     // the caller reads selectProviderId and selectProviderName afterwards.
                     this.DialogResult = DialogResult.OK;

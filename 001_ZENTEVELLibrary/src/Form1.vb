@@ -68,6 +68,7 @@ Public Class Form1
         Dim directories As String
         Dim msgBoxPrompt As String
         Dim sDrive As String
+        Dim copyFailed As Boolean = False
 
         msgBoxPrompt = "ZENTEVEL Player Version 1.0 Library Copier" & vbCrLf
         msgBoxPrompt &= "Please Insert the original ZENTEVEL CD in tray then press YES" & vbCrLf
@@ -80,14 +81,16 @@ Public Class Form1
         ' abandons that folder and the loop moves on to the next one.
         On Error Resume Next
         psDirList = Directory.GetDirectories(cdPath & "SlideShowPhotos")
-        If Err.Number <> 0 Then
+        Do While Err.Number <> 0
             ' 68 is Yes/No buttons with the information icon.
             RESULT = MsgBox(msgBoxPrompt, 68)
             If RESULT = MsgBoxResult.No Then
                 End
             End If
-            End
-        End If
+            Err.Clear()
+            cdPath = GetFirstCdRomDriveLetter()
+            psDirList = Directory.GetDirectories(cdPath & "SlideShowPhotos")
+        Loop
 
         directories = Nothing
         srcPath = System.Environment.SystemDirectory
@@ -102,7 +105,11 @@ Public Class Form1
             PSDir = StrReverse(directories)
             PSDir = Strings.Left(PSDir, InStr(PSDir, IO.Path.DirectorySeparatorChar) - 1)
             PSDir = StrReverse(PSDir)
+            Err.Clear()
             Call CopyDirectory(directories, sDrive & trgPath & PSDir & "\")
+            If Err.Number <> 0 Then
+                copyFailed = True
+            End If
         Next
         Application.DoEvents()
         'end of function to copy all slide show photos
@@ -112,7 +119,11 @@ Public Class Form1
         FA.AddPathList(System.Security.Permissions.FileIOPermissionAccess.Read Or System.Security.Permissions.FileIOPermissionAccess.Write, srcPath & "\ZENTEVEL.exe")
 
 
-        MsgBox("The ZENTEVEL Player Version 1.0 has been successfuly installed!", 64)
+        If copyFailed Then
+            MsgBox("Some photographs could not be copied to the library.", 16)
+        Else
+            MsgBox("The ZENTEVEL Player Version 1.0 has been successfuly installed!", 64)
+        End If
         End
     End Function
 

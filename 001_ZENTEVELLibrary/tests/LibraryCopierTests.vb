@@ -41,16 +41,17 @@ Public Class LibraryCopierTests
 
     ' The copy job from the program's start: a stand-in CD folder goes in, the library folder gets
     ' each category's photos. The program ends after its "installed" message, answered with Enter.
-    <Fact>
-    Public Sub Start_CopiesTheCdPhotosIntoTheLibraryFolder()
+    ' With the CD put in only when the program asks for it, Yes (Enter) copies it then.
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub Start_CopiesTheCdPhotosIntoTheLibraryFolder(ByVal cdPutInWhenAsked As Boolean)
         Dim cd As String = NewTempFolder()
         Dim work As String = NewTempFolder()
         Dim category As String = "Beach" & Guid.NewGuid().ToString("N").Substring(0, 8)
         Dim library As String = "/Program files/Example Vendor/ZENTEVEL/Images/SlideShowPhotos/" & category
         Try
-            Directory.CreateDirectory(Path.Combine(cd, "SlideShowPhotos", category))
-            File.WriteAllText(Path.Combine(cd, "SlideShowPhotos", category, "one.jpg"), "1")
-            File.WriteAllText(Path.Combine(cd, "SlideShowPhotos", category, "two.jpg"), "2")
+            If Not cdPutInWhenAsked Then PutInCd(cd, category)
 
             Dim info As New ProcessStartInfo("mono", """" & Path.Combine(ProgramFolder(), "ZENTEVELLibrary.exe") & """")
             info.UseShellExecute = False
@@ -61,6 +62,11 @@ Public Class LibraryCopierTests
                 Dim deadline As DateTime = DateTime.Now.AddSeconds(60)
                 Do Until p.HasExited OrElse DateTime.Now > deadline
                     Threading.Thread.Sleep(1000)
+                    If cdPutInWhenAsked AndAlso XdotoolFinds("^Yes$") Then
+                        PutInCd(cd, category)
+                        cdPutInWhenAsked = False
+                        PressEnter()
+                    End If
                     If Directory.Exists(library) AndAlso Directory.GetFiles(library).Length = 2 Then PressEnter()
                 Loop
                 If Not p.HasExited Then p.Kill()
@@ -80,6 +86,21 @@ Public Class LibraryCopierTests
         Dim here As String = Path.GetDirectoryName(GetType(LibraryCopierTests).Assembly.Location)
         Dim configuration As String = Path.GetFileName(Path.GetDirectoryName(here))
         Return Path.GetFullPath(Path.Combine(here, "..", "..", "..", "..", "src", "bin", configuration, "net48"))
+    End Function
+
+    Private Shared Sub PutInCd(ByVal cd As String, ByVal category As String)
+        Directory.CreateDirectory(Path.Combine(cd, "SlideShowPhotos", category))
+        File.WriteAllText(Path.Combine(cd, "SlideShowPhotos", category, "one.jpg"), "1")
+        File.WriteAllText(Path.Combine(cd, "SlideShowPhotos", category, "two.jpg"), "2")
+    End Sub
+
+    ' True when a shown window (a message box's button, too) has a name that matches the pattern.
+    Private Shared Function XdotoolFinds(ByVal pattern As String) As Boolean
+        Using search As Process = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name " & pattern) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim found As String = search.StandardOutput.ReadToEnd()
+            search.WaitForExit()
+            Return found.Trim().Length > 0
+        End Using
     End Function
 
     Private Shared Sub PressEnter()

@@ -17,7 +17,7 @@ Partial Public Class Form1
         If System.Diagnostics.Process.GetProcessesByName(System.Diagnostics.Process.GetCurrentProcess().ProcessName).Length > 1 Then
             ' The count includes this process, so more than one means another copy of the program
             ' is already running.
-            System.Windows.Forms.Application.Exit()
+            System.Environment.Exit(0)
         End If
         InitializeComponent()
         Mvol.SetVolume(CInt(MasterVolume))

@@ -162,7 +162,7 @@ static long long position_of(struct mci_device *d)
 {
     long long pos = d->base_ms;
     if (d->playing && !d->paused)
-        pos += (now_ms() - d->started_at) * d->speed / 100;
+        pos += (now_ms() - d->started_at) * d->speed / 1000;
     if (!d->capture) {
         long long end = d->to_ms >= 0 && d->to_ms < d->length_ms ? d->to_ms : d->length_ms;
         if (pos >= end) {
@@ -299,7 +299,7 @@ int mciSendStringA(const char *command, char *ret, int retlen, int hwnd)
         if (!d)
             return MCIERR_UNRECOGNIZED_COMMAND;
         memset(d, 0, sizeof *d);
-        d->to_ms = -1; d->speed = 100; d->volume = 1000;
+        d->to_ms = -1; d->speed = 1000; d->volume = 1000;
         d->bits = 8; d->channels = 1; d->rate = 11025;
         if (strcasecmp(name, "new") == 0) {
             d->capture = 1;
@@ -383,7 +383,7 @@ int mciSendStringA(const char *command, char *ret, int retlen, int hwnd)
         if ((v = word_after(rest, "bitspersample"))) d->bits = atoi(v) == 16 ? 16 : 8;
         else if ((v = word_after(rest, "channels"))) d->channels = atoi(v) == 2 ? 2 : 1;
         else if ((v = word_after(rest, "samplespersec"))) d->rate = atoi(v) > 0 ? atoi(v) : d->rate;
-        else if ((v = word_after(rest, "speed"))) { hold(d); d->speed = atoi(v) > 0 ? atoi(v) : 100; }
+        else if ((v = word_after(rest, "speed"))) { hold(d); d->speed = atoi(v) > 0 ? atoi(v) : 1000; }
         return 0;
     }
     if (strcasecmp(verb, "setaudio") == 0) {

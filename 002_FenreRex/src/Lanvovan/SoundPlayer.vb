@@ -88,7 +88,7 @@ Public Class SoundPlayer
         'Property to return whether a file is open or not
         Public ReadOnly Property isFileOpen() As Boolean
             Get
-                ' Set by OpenFile and PlayFile; cleared only by CloseFile.
+                ' Set by OpenFile and PlayFile; cleared by CloseFile and CloseAllFiles.
                 Return m_FileOpen
             End Get
         End Property
@@ -279,7 +279,7 @@ Public Class SoundPlayer
         Public Property GetStatus() As String
             Get
                 'Get the current status for the sound file
-                Return m_FileStatus = GetFileStatus
+                Return GetFileStatus
             End Get
             Set(ByVal Value As String)
                 'Set the current status for the sound file
@@ -405,6 +405,7 @@ Public Class SoundPlayer
 
             'Close the file
             SendMCICommand("Close All", "", False)
+            m_FileOpen = False
 
             'Announce all files closed
             RaiseEvent SoundClosed(m_Alias)
@@ -423,8 +424,8 @@ Public Class SoundPlayer
             CloseFile()
 
             'Send the open command
-            ErrCode = "open " + GetDosPath(m_Filename) + _
-                " type MPEGVideo alias " + m_Alias
+            ErrCode = "open """ + GetDosPath(m_Filename) + _
+                """ type MPEGVideo alias " + m_Alias
 
             ' The whole command is in sCommand and mVID is empty, so nothing is appended. Error
             ' checking is on, so a failed open surfaces through MCIError.
@@ -732,7 +733,7 @@ Public Class SoundPlayer
             m_LVolume = m_Volume
             m_RVolume = m_Volume
 
-            SendMCICommand("setaudio " + m_Alias + " Volume to " + CStr(m_Volume), "", True)
+            SendMCICommand("setaudio " + m_Alias + " Volume to " + CStr(m_Volume * 10), "", True)
 
         End Sub
 
@@ -743,7 +744,7 @@ Public Class SoundPlayer
                 Exit Sub
             End If
 
-            SendMCICommand("setaudio " + m_Alias + " left Volume to " + CStr(m_LVolume), "", True)
+            SendMCICommand("setaudio " + m_Alias + " left Volume to " + CStr(m_LVolume * 10), "", True)
 
         End Sub
 
@@ -754,7 +755,7 @@ Public Class SoundPlayer
                 Exit Sub
             End If
 
-            SendMCICommand("setaudio " + m_Alias + " right Volume to " + CStr(m_RVolume), "", True)
+            SendMCICommand("setaudio " + m_Alias + " right Volume to " + CStr(m_RVolume * 10), "", True)
 
         End Sub
 
@@ -765,7 +766,7 @@ Public Class SoundPlayer
                 Exit Sub
             End If
 
-            SendMCICommand("set " + m_Alias + " speed " + CStr(m_Speed), "", True)
+            SendMCICommand("set " + m_Alias + " speed " + CStr(m_Speed * 10), "", True)
 
         End Sub
 
@@ -796,6 +797,12 @@ Public Class SoundPlayer
             DosPath = New String(Temp, plen)
 
             res = GetShortPathName(LongPath, DosPath, plen)
+            If res > plen Then
+                plen = res
+                DosPath = New String(Temp, plen)
+                res = GetShortPathName(LongPath, DosPath, plen)
+            End If
+            If res = 0 Then Return LongPath
 
             'Now you are a better programmer because you know getShortpath is 
             ' useful

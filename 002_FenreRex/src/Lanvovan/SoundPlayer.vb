@@ -310,7 +310,7 @@ Public Class SoundPlayer
                 Return StripPath(ErrString)
             Else
                 'Get the error code from MCI
-                mciGetErrorString(ErrCode, ErrString, 128)
+                mciGetErrorString(ErrCode, ErrString, BufferSize)
                 'Return the error description, after ditching all the NULLs
                 Return StripPath(ErrString)
             End If
@@ -601,14 +601,14 @@ Public Class SoundPlayer
             ErrCode = "set " & m_Alias & " time format frames"
             ' This sets the time unit for this alias to frames. From here on, Length, Position,
             ' seek and the from/to range all count frames. The result of this call is not checked.
-            res = mciSendString(ErrCode, sTemp, 128, 0)
+            res = mciSendString(ErrCode, sTemp, BufferSize, 0)
 
             'Fill the frame string with nothing but null characters
             sTemp = New String(Temp, BufferSize)
 
             'Get the length of the file. 
             ErrCode = "status " + m_Alias + " length"
-            res = mciSendString(ErrCode, sTemp, 128, 0)
+            res = mciSendString(ErrCode, sTemp, BufferSize, 0)
 
             'Get an error if it should happen
             sError = getMCIError(res)
@@ -663,7 +663,7 @@ Public Class SoundPlayer
             'You are now going to look at the position of this file
             'Ask MCI for what it knows so you can show that value in the GUI
             ErrCode = "status " + m_Alias + " position"
-            res = mciSendString(ErrCode, sTemp, 128, 0)
+            res = mciSendString(ErrCode, sTemp, BufferSize, 0)
 
             'Get an error if it should happen
             sError = getMCIError(res)

@@ -418,18 +418,18 @@ Public Class SoundPlayer
         ''' files.
         ''' </summary>
         Public Sub OpenFile()
-            Dim ErrCode As String
+            Dim sCommand As String
 
             'Close the file if it's already open and playing
             CloseFile()
 
             'Send the open command
-            ErrCode = "open """ + GetDosPath(m_Filename) + _
+            sCommand = "open """ + GetDosPath(m_Filename) + _
                 """ type MPEGVideo alias " + m_Alias
 
             ' The whole command is in sCommand and mVID is empty, so nothing is appended. Error
             ' checking is on, so a failed open surfaces through MCIError.
-            SendMCICommand(ErrCode, "", True)
+            SendMCICommand(sCommand, "", True)
 
             'Post Condition: File Was Opened
 
@@ -583,7 +583,7 @@ Public Class SoundPlayer
         ''' query fails. SoundLenChanged is raised either way.
         ''' </summary>
         Private Sub getTotalFrames()
-            Dim ErrCode As String
+            Dim sCommand As String
             Dim sError As String
             Dim res As Integer
             Dim sTemp As String
@@ -598,17 +598,17 @@ Public Class SoundPlayer
 
             'Get the length of this video or sound file to be played
             'Ask MCI for a frame listing of the total length
-            ErrCode = "set " & m_Alias & " time format frames"
+            sCommand = "set " & m_Alias & " time format frames"
             ' This sets the time unit for this alias to frames. From here on, Length, Position,
             ' seek and the from/to range all count frames. The result of this call is not checked.
-            res = mciSendString(ErrCode, sTemp, BufferSize, 0)
+            res = mciSendString(sCommand, sTemp, BufferSize, 0)
 
             'Fill the frame string with nothing but null characters
             sTemp = New String(Temp, BufferSize)
 
             'Get the length of the file. 
-            ErrCode = "status " + m_Alias + " length"
-            res = mciSendString(ErrCode, sTemp, BufferSize, 0)
+            sCommand = "status " + m_Alias + " length"
+            res = mciSendString(sCommand, sTemp, BufferSize, 0)
 
             'Get an error if it should happen
             sError = getMCIError(res)
@@ -650,7 +650,7 @@ Public Class SoundPlayer
         ''' raised on every call, including each timer tick.
         ''' </summary>
         Public Sub GetPosition()
-            Dim ErrCode As String
+            Dim sCommand As String
             Dim sError As String
             Dim res As Integer
             Dim sTemp As String
@@ -662,8 +662,8 @@ Public Class SoundPlayer
 
             'You are now going to look at the position of this file
             'Ask MCI for what it knows so you can show that value in the GUI
-            ErrCode = "status " + m_Alias + " position"
-            res = mciSendString(ErrCode, sTemp, BufferSize, 0)
+            sCommand = "status " + m_Alias + " position"
+            res = mciSendString(sCommand, sTemp, BufferSize, 0)
 
             'Get an error if it should happen
             sError = getMCIError(res)

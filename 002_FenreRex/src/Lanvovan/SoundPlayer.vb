@@ -290,7 +290,7 @@ Public Class SoundPlayer
         'Sub to retrieve error messages from the MCI control
         Private Function getMCIError(ByVal ErrCode As Integer) As String
             Dim ErrString As String
-            ' Temp is never assigned and so is NUL. The buffer starts as all NULs so StripPath can
+            ' Temp is never assigned and so is NUL. The buffer starts as all NULs so StripNulls can
             ' find where the API's text ends.
             Dim Temp As Char
             Dim BufferSize As Integer = 128
@@ -307,12 +307,12 @@ Public Class SoundPlayer
             If ErrCode = 0 Then
                 ' With code 0 the buffer is untouched and strips to zero length. Callers treat a
                 ' zero-length result as no error.
-                Return StripPath(ErrString)
+                Return StripNulls(ErrString)
             Else
                 'Get the error code from MCI
                 mciGetErrorString(ErrCode, ErrString, BufferSize)
                 'Return the error description, after ditching all the NULLs
-                Return StripPath(ErrString)
+                Return StripNulls(ErrString)
             End If
 
             'Now you are a better programmer because you know MCIError works
@@ -806,12 +806,12 @@ Public Class SoundPlayer
 
             'Now you are a better programmer because you know getShortpath is 
             ' useful
-            Return StripPath(DosPath)
+            Return StripNulls(DosPath)
 
         End Function
 
         'Sub to strip the null values from the end of the string
-        Private Function StripPath(ByVal mString As String) As String
+        Private Function StripNulls(ByVal mString As String) As String
             ' Temp is never assigned, so it holds the Char default, the NUL character. The string
             ' is cut at its first NUL: "12" followed by 126 NULs comes back as "12", and a buffer
             ' of only NULs comes back with zero length.

@@ -105,9 +105,8 @@ Partial Public Class Form1
             strSongDate = DR.GetValue(2).ToString
             AddPoetName(PoetName)
         Loop
-        ' The Lyrics table must hold at least one row. With no rows the list is empty, and setting
-        ' SelectedIndex to 0 throws.
-        Me.CB_SelectPoet.SelectedIndex = 0
+        ' With no rows (an empty Lyrics table) the list is empty and no poet is selected.
+        If Me.CB_SelectPoet.Items.Count > 0 Then Me.CB_SelectPoet.SelectedIndex = 0
         CON.Close()
     End Sub
 

@@ -390,7 +390,8 @@ Partial Public Class Form1
         LyricsReader = wCmd.ExecuteReader(CommandBehavior.CloseConnection)
 
         ' A missing row means the record number has no record, for example after a deletion. The
-        ' number keeps stepping in the same direction and the lookup retries until a row is found.
+        ' number keeps stepping in the same direction and the lookup retries until a row is found,
+        ' or until an end is reached: there it stops with a thud and the shown lyric stays.
         If Not LyricsReader.HasRows Then
             If Direction Then
                 RecordLyric += 1
@@ -398,6 +399,8 @@ Partial Public Class Form1
                 If RecordLyric > TotalNumberOfRecords Then
                     RecordLyric = TotalNumberOfRecords
                     PlaySound(PathSound + "App\Thud1.wav", 1) ' THUD 
+                    LyricsConnection.Close()
+                    Exit Sub
                 End If
             Else
                 RecordLyric -= 1
@@ -405,6 +408,8 @@ Partial Public Class Form1
                 If RecordLyric < 0 Then
                     RecordLyric = 1
                     PlaySound(PathSound + "App\Thud1.wav", 1) ' THUD 
+                    LyricsConnection.Close()
+                    Exit Sub
                 End If
             End If
             LyricsConnection.Close()

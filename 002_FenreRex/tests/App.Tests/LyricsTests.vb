@@ -79,6 +79,21 @@ Public Class LyricsTests
         End Using
     End Sub
 
+    ' On first use, with no lyrics yet, the Player starts with no poet, and the zoomed lyric's
+    ' Next stops at the end.
+    <Fact>
+    Public Sub EmptyLyricsTable_StartsThePlayer_AndTheZoomedLyricStopsAtTheEnd()
+        Using data As New PlayerData
+            data.Execute("DELETE FROM Lyrics")
+            Using player As New PlayerForm
+                Assert.Equal(0, player.Form.CB_SelectPoet.Items.Count)
+                player.Run("PB_Lyrics_Click")
+                player.Run("PB_NextButton_Click")
+                Assert.Equal(0, RecordLyric)
+            End Using
+        End Using
+    End Sub
+
     ' Each tick shows the next record and wraps after the last.
     <Fact>
     Public Sub LyricsRotation_ShowsTheNextLyricAndWraps()

@@ -260,11 +260,11 @@ Partial Public Class Form1
         Dim StrName As String = Nothing
         Dim SystemTodayDate As DateTime = DateTime.Today
         '      Day_Month_Year
-        Dim Today_Day_2ch As String = Microsoft.VisualBasic.Left(SystemTodayDate.ToShortDateString, 2)
+        Dim Today_Day_2ch As String = SystemTodayDate.ToString("dd")
         SystemTodayDate = DateTime.Today
-        Dim Today_Month_2ch As String = Mid(SystemTodayDate.ToShortDateString, 4, 2)
+        Dim Today_Month_2ch As String = SystemTodayDate.ToString("MM")
         SystemTodayDate = DateTime.Today
-        Dim Today_Year As String = Microsoft.VisualBasic.Right(SystemTodayDate.ToShortDateString, 2)
+        Dim Today_Year As String = SystemTodayDate.ToString("yy")
 
         For iFileList = 0 To NumberSelected - 1
             ProgressBar1.Value = iFileList
@@ -278,9 +278,9 @@ Partial Public Class Form1
             StrNameN = CStr(LB_Files.SelectedItems(iFileList))
             StrName = If(CB_AutoRename.Checked, StrNameRI, StrNameN)
             If IO.File.Exists(PathImages & "SlideShowPhotos\" & PathTo & "\" & StrName) Then
-                ' An existing target is removed only when overwrite is checked; otherwise
-                ' File.Copy raises an IOException because the target exists.
-                If CB_Overwrite.Checked = True Then Kill(PathImages & "SlideShowPhotos\" & PathTo & "\" & StrName)
+                ' An existing target is removed only when overwrite is checked; otherwise the file
+                ' is left as it is and not copied.
+                If CB_Overwrite.Checked = True Then Kill(PathImages & "SlideShowPhotos\" & PathTo & "\" & StrName) Else Continue For
             End If
 
             If CB_AutoRename.Checked = True Then
@@ -453,11 +453,11 @@ Partial Public Class Form1
         Dim StrName As String = Nothing
         Dim SystemTodayDate As DateTime = DateTime.Today
         '      Day_Month_Year
-        Dim Today_Day_2ch As String = Microsoft.VisualBasic.Left(SystemTodayDate.ToShortDateString, 2)
+        Dim Today_Day_2ch As String = SystemTodayDate.ToString("dd")
         SystemTodayDate = DateTime.Today
-        Dim Today_Month_2ch As String = Mid(SystemTodayDate.ToShortDateString, 4, 2)
+        Dim Today_Month_2ch As String = SystemTodayDate.ToString("MM")
         SystemTodayDate = DateTime.Today
-        Dim Today_Year As String = Microsoft.VisualBasic.Right(SystemTodayDate.ToShortDateString, 2)
+        Dim Today_Year As String = SystemTodayDate.ToString("yy")
 
         For iFileList = 0 To NumberSelected - 1
             PB_SoundTransfer.Value = iFileList
@@ -471,8 +471,8 @@ Partial Public Class Form1
             StrName = If(CB_SoundRenameFiles.Checked, StrNameRI, StrNameN)
             If IO.File.Exists(PathFrom & StrName) Then
                 ' As with pictures, an existing file is removed only when overwrite is checked;
-                ' otherwise File.Copy raises an IOException.
-                If CB_SoundOverwriteFiles.Checked = True Then Kill(PathFrom & StrName)
+                ' otherwise it is left as it is and not copied.
+                If CB_SoundOverwriteFiles.Checked = True Then Kill(PathFrom & StrName) Else Continue For
             End If
             If CB_SoundRenameFiles.Checked = True Then
                 IO.File.Copy(TBX_SoundDirectory.Text & "\" & StrNameN, PathFrom & StrNameRI)

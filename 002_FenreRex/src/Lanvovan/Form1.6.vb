@@ -157,7 +157,7 @@ Partial Public Class Form1
                 ' GetUpperBound(0) is the file count minus one, so one file gives 0 and an empty
                 ' folder gives -1.
                 aa = (strSongFiles.GetUpperBound(0))
-                If aa = 0 Or Not (cc = True) Then
+                If aa < 0 Or Not (cc = True) Then
                     MsgBox("There are no music files under the Music directory!", MsgBoxStyle.Exclamation)
                     Return False
                 End If
@@ -706,9 +706,8 @@ Partial Public Class Form1
 
             ' Return an integer that contains how many files in the library.
             Dim tt As Integer = FileList.GetUpperBound(0)
-            ' tt is the file count minus one, so a Music folder with one file or none disables the
-            ' library button.
-            If tt <= 0 Then
+            ' tt is the file count minus one, so an empty Music folder disables the library button.
+            If tt < 0 Then
                 LibraryState = False
                 PB_JBCDLib.Enabled = False
             Else

@@ -223,12 +223,13 @@ Partial Public Class Form1
             SessionType = ListView2.Items.Item(JB_PlayingIndex - 1 + UserIndex).SubItems(2).Text
             AllIndex = CInt(ListView2.Items.Item(JB_PlayingIndex - 1 + UserIndex).SubItems(0).Text)
         End If
-        Pext = Microsoft.VisualBasic.Right(TrackName, 3)
+        Pext = Microsoft.VisualBasic.Right(TrackName, 3).ToLower
 
         ' This is a substring search over the joined list, so any three characters found anywhere
         ' in it pass. Any other ending makes the method call itself again to pick another track
-        ' under the same mode.
+        ' under the same mode, past this row: a checked row is unchecked, else the index moves on.
         If InStr("wmacdamp3m3uwav", Pext) = 0 Then
+            If SelectedTrackCount > 0 Then ListView2.CheckedItems.Item(0).Checked = False Else JB_PlayingIndex = AllIndex
             JukeBoxEngine(False)
             Exit Sub
         End If

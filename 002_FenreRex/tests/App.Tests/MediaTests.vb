@@ -35,6 +35,7 @@ Public Class MediaTests
         Dim source As String = NewFolder()
         Dim category As String = "Trip" & Guid.NewGuid().ToString("N").Substring(0, 6)
         Dim music As String = Path.Combine(Here, "Sounds", "Music")
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Try
             For Each name As String In New String() {"a.jpg", "b.jpg"}
                 Using picture As New Drawing.Bitmap(4, 4)
@@ -53,6 +54,14 @@ Public Class MediaTests
                 player.Run("BT_Transfer_Click")
                 Assert.Equal(2, player.Answered)
                 Assert.Equal(New String() {"a.jpg", "b.jpg"}, Directory.GetFiles(Path.Combine(Here, "images", "SlideShowPhotos", category)).Select(Function(x) Path.GetFileName(x)).OrderBy(Function(x) x).ToArray())
+                ' Again, with overwrite unchecked: the files there are kept. Then renamed, on a
+                ' culture whose short date starts with the year ("2026/12/17"): ddMMyy in the name.
+                player.Run("BT_Transfer_Click")
+                Assert.True(f.BT_Transfer.Enabled)
+                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                f.CB_AutoRename.Checked = True
+                player.Run("BT_Transfer_Click")
+                Assert.Equal(2, Directory.GetFiles(Path.Combine(Here, "images", "SlideShowPhotos", category), "img_?_" & Today.ToString("ddMMyy") & "*.jpg").Length)
 
                 player.Run("Button2_Click1")
                 f.TBX_SoundDirectory.Text = source
@@ -61,11 +70,53 @@ Public Class MediaTests
                 player.Run("BT_SoundTransfer_Click")
                 Assert.True(IO.File.Exists(Path.Combine(music, "tune.wav")))
                 Assert.True(f.BT_SoundTransfer.Enabled)
+                player.Run("BT_SoundTransfer_Click")
+                f.CB_SoundRenameFiles.Checked = True
+                player.Run("BT_SoundTransfer_Click")
+                Assert.Single(Directory.GetFiles(music, "Snd_0_" & Today.ToString("ddMMyy") & "*.wav"))
             End Using
         Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+            For Each renamed As String In Directory.GetFiles(music, "Snd_*") : IO.File.Delete(renamed) : Next
             Directory.Delete(source, True)
             If Directory.Exists(Path.Combine(Here, "images", "SlideShowPhotos", category)) Then Directory.Delete(Path.Combine(Here, "images", "SlideShowPhotos", category), True)
             If IO.File.Exists(Path.Combine(music, "tune.wav")) Then IO.File.Delete(Path.Combine(music, "tune.wav"))
+        End Try
+    End Sub
+
+    ' A library of one track is listed, and with a CD in the drive the switch to it is offered. A
+    ' checked row that the jukebox can't play (a text file) is passed over, and an upper-case
+    ' ".WAV" is played.
+    <Fact>
+    Public Sub Jukebox_ListsALibraryOfOneTrack_AndPassesOverACheckedRowItCannotPlay()
+        Dim music As String = Path.Combine(Here, "Sounds", "Music"), cd As String = NewFolder()
+        Dim notes As String = Path.Combine(music, "01 notes.txt"), second As String = Path.Combine(music, "02 Second.WAV")
+        Dim previous As String = Environment.CurrentDirectory
+        Try
+            WriteWav(second, 300)
+            WriteWav(Path.Combine(cd, "Track01.wav"), 300)
+            Environment.CurrentDirectory = cd
+            Environment.SetEnvironmentVariable("WINAPI_CDROM", cd)
+            Using data As New PlayerData, player As PlayerForm = OpenJukebox()
+                Assert.Equal(1, player.Form.ListView2.Items.Count)
+                Assert.True(player.Form.PB_JBCDLib.Enabled)
+            End Using
+            Environment.SetEnvironmentVariable("WINAPI_CDROM", Nothing)
+            Environment.CurrentDirectory = previous
+            IO.File.WriteAllText(notes, "not a sound")
+            Using data As New PlayerData, player As PlayerForm = OpenJukebox()
+                player.Form.ListView2.Items(0).Checked = True
+                player.Run("PB_JBPlay_Click")
+                Assert.Equal("02 Second.WAV", TrackName)
+                Assert.True(SndPlaying)
+                player.Run("PB_JBStop_Click")
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("WINAPI_CDROM", Nothing)
+            Environment.CurrentDirectory = previous
+            Directory.Delete(cd, True)
+            IO.File.Delete(notes)
+            IO.File.Delete(second)
         End Try
     End Sub
 

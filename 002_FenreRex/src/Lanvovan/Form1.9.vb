@@ -530,9 +530,8 @@ Partial Public Class Form1
             R = Second(Now).ToString
             Z2 = I.ToString
 
-            ' M still holds the previous file's name or album entry here, so the suffix is its
-            ' last four characters. On the first file M is Nothing and the suffix is empty.
-            M2 = Strings.Right(M, 4)
+            ' The suffix is the last four characters of this file's name, its extension with the dot.
+            M2 = Strings.Right(files(I).Name, 4)
             ' The prefix is day, month, year, hour, minute and second with no zero padding,
             ' followed by the file index and the suffix.
             NewFilePrefix = "_" & S & N & Z & C & X & R & Z2 & M2

@@ -225,6 +225,42 @@ Public Class MediaTests
         End Try
     End Sub
 
+    ' The CD's files added to the library under an album name, renamed: each copy keeps its own
+    ' extension.
+    <Fact>
+    Public Sub AddLibrary_CopiesTheCdFilesRenamed_WithTheirOwnExtensions()
+        Dim cd As String = NewFolder()
+        Dim music As String = Path.Combine(Here, "Sounds", "Music")
+        Dim previous As String = Environment.CurrentDirectory
+        Dim answer As New Timer With {.Interval = 50}
+        Try
+            WriteWav(Path.Combine(cd, "a.wav"), 100)
+            IO.File.WriteAllText(Path.Combine(cd, "b.mp3"), "")
+            Environment.CurrentDirectory = cd
+            Environment.SetEnvironmentVariable("WINAPI_CDROM", cd)
+            Using data As New PlayerData, player As New PlayerForm
+                ' The question is answered Yes, the album name "Trip" typed and OK pressed.
+                AddHandler answer.Tick, Sub()
+                                            For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToArray()
+                                                Dim boxes As TextBox() = f.Controls.OfType(Of TextBox).ToArray()
+                                                If boxes.Length > 0 Then boxes(0).Text = "Trip"
+                                                f.DialogResult = If(boxes.Length > 0, DialogResult.OK, DialogResult.Yes)
+                                            Next
+                                        End Sub
+                answer.Start()
+                player.Form.CB_AutoRename.Checked = True
+                player.Run("PB_AddLibrary_Click")
+                Assert.Equal(New String() {".mp3", ".wav"}, Directory.GetFiles(music, "Trip_*").Select(Function(x) Path.GetExtension(x)).OrderBy(Function(x) x).ToArray())
+            End Using
+        Finally
+            answer.Stop()
+            Environment.SetEnvironmentVariable("WINAPI_CDROM", Nothing)
+            Environment.CurrentDirectory = previous
+            Directory.Delete(cd, True)
+            For Each copied As String In Directory.GetFiles(music, "Trip_*") : IO.File.Delete(copied) : Next
+        End Try
+    End Sub
+
     <Fact>
     Public Sub VoiceRecorder_SavesAWavNamedAfterTheLyric()
         Dim saved As String = Path.Combine(Here, "Sounds", "My-Sounds", "Recorded Lyric.wav")

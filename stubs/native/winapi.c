@@ -60,21 +60,26 @@ int GetDriveTypeA(const char *root)
     return DRIVE_NO_ROOT_DIR;
 }
 
-/* The Visual Basic MEMORYSTATUS declares every field as Long, so each is 8 bytes here. */
-void GlobalMemoryStatus(long long *status)
+/* MEMORYSTATUS as Windows lays it out: two 32-bit words, then six pointer-sized (SIZE_T) fields. */
+typedef struct {
+    unsigned int dwLength, dwMemoryLoad;
+    size_t dwTotalPhys, dwAvailPhys, dwTotalPageFile, dwAvailPageFile, dwTotalVirtual, dwAvailVirtual;
+} MEMORYSTATUS;
+
+void GlobalMemoryStatus(MEMORYSTATUS *status)
 {
     struct sysinfo si;
     sysinfo(&si);
     unsigned long long unit = si.mem_unit ? si.mem_unit : 1;
     unsigned long long total = si.totalram * unit, avail = (si.freeram + si.bufferram) * unit;
-    status[0] = 64;
-    status[1] = total ? (long long)(100 - avail * 100 / total) : 0;
-    status[2] = (long long)total;
-    status[3] = (long long)avail;
-    status[4] = (long long)((si.totalram + si.totalswap) * unit);
-    status[5] = (long long)((si.freeram + si.freeswap) * unit);
-    status[6] = (long long)total;
-    status[7] = (long long)avail;
+    status->dwLength = sizeof(MEMORYSTATUS);
+    status->dwMemoryLoad = total ? (unsigned int)(100 - avail * 100 / total) : 0;
+    status->dwTotalPhys = total;
+    status->dwAvailPhys = avail;
+    status->dwTotalPageFile = (si.totalram + si.totalswap) * unit;
+    status->dwAvailPageFile = (si.freeram + si.freeswap) * unit;
+    status->dwTotalVirtual = total;
+    status->dwAvailVirtual = avail;
 }
 
 /* This file system has no short names: the short path is the long one. */

@@ -304,14 +304,14 @@ Module Module1
     Declare Sub GlobalMemoryStatus Lib "kernel32.dll" (ByRef lpBuffer As MEMORYSTATUS)
     Public Structure MEMORYSTATUS
 
-        Dim dwLength As Long
-        Dim dwMemoryLoad As Long
-        Dim dwTotalPhys As Long
-        Dim dwAvailPhys As Long
-        Dim dwTotalPageFile As Long
-        Dim dwAvailPageFile As Long
-        Dim dwTotalVirtual As Long
-        Dim dwAvailVirtual As Long
+        Dim dwLength As Integer
+        Dim dwMemoryLoad As Integer
+        Dim dwTotalPhys As IntPtr
+        Dim dwAvailPhys As IntPtr
+        Dim dwTotalPageFile As IntPtr
+        Dim dwAvailPageFile As IntPtr
+        Dim dwTotalVirtual As IntPtr
+        Dim dwAvailVirtual As IntPtr
     End Structure
 
     ''' <summary>

@@ -18,6 +18,9 @@ Public Class StartTests
         End Try
         Assert.True(Module1.CheckMem(32 * 1024 * 1024))
         Assert.False(Module1.CheckMem(Long.MaxValue))
+        ' The free memory is read, not the total: the machine's whole memory is never all free.
+        Dim totalKb As Long = CLng(IO.File.ReadLines("/proc/meminfo").First().Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)(1))
+        Assert.False(Module1.CheckMem(totalKb * 1024))
     End Sub
 
     ' The trial check in the splash's constructor: a first start ('none') records today's date and

@@ -618,13 +618,15 @@ namespace FenreRex
             this.bOutputPicOnly = bOutputPicOnly;
             ProductDB outProduct = new ProductDB();
             //需要上传的ftp文件
-            ftpArr.Clear();
+            // A restart that resumes the data step keeps the list, as the picture copy is skipped.
+            if (!bOutputtingData) ftpArr.Clear();
 
             #region 输出图片
             // bOutputtingData is still true when continueImportData restarts after a failure
             // during the data step, so the picture copy is skipped on the restart. It is set to
-            // false only after every row has been written.
-            if (!checkDataOnly.Checked && !bOutputtingData)
+            // false only after every row has been written. A pictures-only run copies the
+            // pictures even while the data-only box is checked.
+            if ((!checkDataOnly.Checked || bOutputPicOnly) && !bOutputtingData)
             {
                 int iRow = 0;
                 setLblStatusText("(正在复制图片...)");
@@ -1276,9 +1278,12 @@ namespace FenreRex
                 catch (Exception ex)
                 {
                     MessageBox.Show(ex.Message);
-                    // After a failure the loop stops. The index is still reset to 0 below and the
-                    // completion lines are written anyway.
-                    break;
+                    // After a failure the export fails and is restarted (productCallBack). The
+                    // restart skips the picture copy and the rows, which are done, and goes on
+                    // uploading from this file.
+                    bOutputtingData = true;
+                    currentRow = dtProduct.Rows.Count;
+                    throw;
                 }
             }
 

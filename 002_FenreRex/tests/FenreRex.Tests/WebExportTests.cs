@@ -54,10 +54,13 @@ public class WebExportTests
                     Run(web, button, web, EventArgs.Empty);
                     WaitUntil(() => Field<Button>(web, "toWebSiteBtn").Enabled, 60);
                 }));
+                // Pictures only, even with the data-only box checked.
+                Field<CheckBox>(web, "checkDataOnly").Checked = true;
                 Export(picturesOnly, "button2_Click");
                 Assert.True(File.Exists(Path.Combine(picturesOnly, "Web" + tag, "w1.jpg")));
                 Assert.True(File.Exists(Path.Combine(picturesOnly, "Web" + tag, "w1_small.jpg")));
                 Assert.Empty(WebRows().Rows.Cast<DataRow>());
+                Field<CheckBox>(web, "checkDataOnly").Checked = false;
                 Export(local, "toWebSiteBtn_Click");
             });
 
@@ -130,6 +133,68 @@ public class WebExportTests
             FenreRex.BLL.Product.delProduct(id.ToString());
             Directory.Delete(pictures, true);
             Directory.Delete(picturesOnly, true);
+        }
+    }
+
+    // A full export that fails in the data step (the web site's product table is away for a while),
+    // then at its first upload (a folder stands where the picture goes), restarts itself each time
+    // and ends with both files uploaded and the row written once.
+    [Fact]
+    public void Export_RestartedAfterAFailedRowAndAFailedUpload_UploadsEveryFile_AndWritesTheRowOnce()
+    {
+        string tag = Unique("");
+        string pictures = Path.Combine(Application.StartupPath, "Picture", "Web" + tag), local = Path.Combine(Path.GetTempPath(), "web-" + tag);
+        string log = Path.Combine(Application.StartupPath, "ImportLog.txt"), remote = "ftp://127.0.0.1/mpcs/Files/ProductFile/Web" + tag + "/";
+        Directory.CreateDirectory(pictures);
+        Directory.CreateDirectory(local);
+        File.Delete(log);
+        using (var picture = new Bitmap(300, 200)) picture.Save(Path.Combine(pictures, "w0.jpg"), System.Drawing.Imaging.ImageFormat.Jpeg);
+        int id = FenreRex.BLL.Product.Add(new Hashtable { ["Prd_ItemNo"] = "W" + tag, ["Prd_CName"] = "网站产品", ["TreeId"] = "2",
+            ["PicturePath"] = "Picture\\Web" + tag, ["PictureName"] = "w0.jpg" });
+        string Ftp(string path, string method)
+        {
+            var request = (FtpWebRequest)WebRequest.Create(remote + path);
+            request.Method = method;
+            request.Credentials = new NetworkCredential("standin", "standin");
+            using (var reader = new StreamReader(request.GetResponse().GetResponseStream())) return reader.ReadToEnd();
+        }
+        object Web(string sql)
+        {
+            using (var c = new SqlConnection(DataAccess.websiteConnstr))
+            using (var command = new SqlCommand(sql, c))
+            {
+                command.Parameters.AddWithValue("@n", "W" + tag);
+                c.Open();
+                return command.ExecuteScalar();
+            }
+        }
+        try
+        {
+            Ftp("", WebRequestMethods.Ftp.MakeDirectory);
+            Ftp("w0.jpg", WebRequestMethods.Ftp.MakeDirectory);
+            Web("RENAME TABLE product TO product_away");
+            InWebSiteFrm(id.ToString(), web => Answering(DialogResult.OK, () =>
+            {
+                Field<TextBox>(web, "txtFold").Text = local;
+                Run(web, "toWebSiteBtn_Click", web, EventArgs.Empty);
+                WaitUntil(() => File.Exists(log) && File.ReadAllText(log).Contains("发生错误"), 20);
+                Web("RENAME TABLE product_away TO product");
+                string Uploading() => File.ReadAllText(log).Split(new[] { "完成:导" }, StringSplitOptions.None).Last();
+                WaitUntil(() => File.ReadAllText(log).Contains("完成:导") && Uploading().Contains("发生错误"), 20);
+                Ftp("w0.jpg", WebRequestMethods.Ftp.RemoveDirectory);
+                WaitUntil(() => Field<Button>(web, "toWebSiteBtn").Enabled, 30);
+            }));
+            Assert.Equal(new[] { "w0.jpg", "w0_small.jpg" }, Ftp("", WebRequestMethods.Ftp.ListDirectory)
+                .Split(new[] { '\r', '\n' }, StringSplitOptions.RemoveEmptyEntries).Select(Path.GetFileName).OrderBy(f => f).ToArray());
+            Assert.Equal(1, Convert.ToInt32(Web("SELECT COUNT(*) FROM product WHERE number = @n")));
+        }
+        finally
+        {
+            if (Web("SELECT COUNT(*) FROM information_schema.tables WHERE table_name = 'product_away'").ToString() != "0") Web("RENAME TABLE product_away TO product");
+            FenreRex.BLL.Product.delProduct(id.ToString());
+            Web("DELETE FROM product WHERE number = @n");
+            Directory.Delete(pictures, true);
+            Directory.Delete(local, true);
         }
     }
 

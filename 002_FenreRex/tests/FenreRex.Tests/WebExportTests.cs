@@ -17,6 +17,19 @@ using static ScreenTests;
 // pictures only; the check that every category is on the web site.
 public class WebExportTests
 {
+    // One FTP command on the web site's upload folder for the export tagged tag (WebSiteFrm's ftpRootDir).
+    static string Ftp(string tag, string path, string method)
+    {
+        var request = (FtpWebRequest)WebRequest.Create("ftp://127.0.0.1/mpcs/Files/ProductFile/Web" + tag + "/" + path);
+        request.Method = method;
+        request.Credentials = new NetworkCredential("standin", "standin");
+        using (var reader = new StreamReader(request.GetResponse().GetResponseStream())) return reader.ReadToEnd();
+    }
+
+    // The files uploaded into that folder, by name.
+    static string[] Uploaded(string tag) => Ftp(tag, "", WebRequestMethods.Ftp.ListDirectory)
+        .Split(new[] { '\r', '\n' }, StringSplitOptions.RemoveEmptyEntries).Select(Path.GetFileName).OrderBy(f => f).ToArray();
+
     [Fact]
     public void Export_OfTwoProducts_ReachesTheWebDatabaseAndTheFtpFolder_AndPicturesOnlyWritesNoRows()
     {
@@ -68,14 +81,7 @@ public class WebExportTests
             Assert.Equal(new object[] { "W" + tag + "0", "W" + tag + "1" }, rows.Rows.Cast<DataRow>().Select(r => r["number"]).ToArray());
             Assert.Equal("网站产品0", rows.Rows[0]["name"]);
             Assert.Equal("2", rows.Rows[0]["SoftZlbh"]);
-            var ftp = (FtpWebRequest)WebRequest.Create("ftp://127.0.0.1/mpcs/Files/ProductFile/Web" + tag + "/");
-            ftp.Method = WebRequestMethods.Ftp.ListDirectory;
-            ftp.Credentials = new NetworkCredential("standin", "standin");
-            using (var reader = new StreamReader(ftp.GetResponse().GetResponseStream()))
-            {
-                string[] uploaded = reader.ReadToEnd().Split(new[] { '\r', '\n' }, StringSplitOptions.RemoveEmptyEntries).Select(Path.GetFileName).OrderBy(f => f).ToArray();
-                Assert.Equal(new[] { "w0.jpg", "w0_small.jpg", "w1.jpg", "w1_small.jpg" }, uploaded);
-            }
+            Assert.Equal(new[] { "w0.jpg", "w0_small.jpg", "w1.jpg", "w1_small.jpg" }, Uploaded(tag));
         }
         finally
         {
@@ -144,20 +150,13 @@ public class WebExportTests
     {
         string tag = Unique("");
         string pictures = Path.Combine(Application.StartupPath, "Picture", "Web" + tag), local = Path.Combine(Path.GetTempPath(), "web-" + tag);
-        string log = Path.Combine(Application.StartupPath, "ImportLog.txt"), remote = "ftp://127.0.0.1/mpcs/Files/ProductFile/Web" + tag + "/";
+        string log = Path.Combine(Application.StartupPath, "ImportLog.txt");
         Directory.CreateDirectory(pictures);
         Directory.CreateDirectory(local);
         File.Delete(log);
         using (var picture = new Bitmap(300, 200)) picture.Save(Path.Combine(pictures, "w0.jpg"), System.Drawing.Imaging.ImageFormat.Jpeg);
         int id = FenreRex.BLL.Product.Add(new Hashtable { ["Prd_ItemNo"] = "W" + tag, ["Prd_CName"] = "网站产品", ["TreeId"] = "2",
             ["PicturePath"] = "Picture\\Web" + tag, ["PictureName"] = "w0.jpg" });
-        string Ftp(string path, string method)
-        {
-            var request = (FtpWebRequest)WebRequest.Create(remote + path);
-            request.Method = method;
-            request.Credentials = new NetworkCredential("standin", "standin");
-            using (var reader = new StreamReader(request.GetResponse().GetResponseStream())) return reader.ReadToEnd();
-        }
         object Web(string sql)
         {
             using (var c = new SqlConnection(DataAccess.websiteConnstr))
@@ -170,8 +169,8 @@ public class WebExportTests
         }
         try
         {
-            Ftp("", WebRequestMethods.Ftp.MakeDirectory);
-            Ftp("w0.jpg", WebRequestMethods.Ftp.MakeDirectory);
+            Ftp(tag, "", WebRequestMethods.Ftp.MakeDirectory);
+            Ftp(tag, "w0.jpg", WebRequestMethods.Ftp.MakeDirectory);
             Web("RENAME TABLE product TO product_away");
             InWebSiteFrm(id.ToString(), web => Answering(DialogResult.OK, () =>
             {
@@ -181,11 +180,10 @@ public class WebExportTests
                 Web("RENAME TABLE product_away TO product");
                 string Uploading() => File.ReadAllText(log).Split(new[] { "完成:导" }, StringSplitOptions.None).Last();
                 WaitUntil(() => File.ReadAllText(log).Contains("完成:导") && Uploading().Contains("发生错误"), 20);
-                Ftp("w0.jpg", WebRequestMethods.Ftp.RemoveDirectory);
+                Ftp(tag, "w0.jpg", WebRequestMethods.Ftp.RemoveDirectory);
                 WaitUntil(() => Field<Button>(web, "toWebSiteBtn").Enabled, 30);
             }));
-            Assert.Equal(new[] { "w0.jpg", "w0_small.jpg" }, Ftp("", WebRequestMethods.Ftp.ListDirectory)
-                .Split(new[] { '\r', '\n' }, StringSplitOptions.RemoveEmptyEntries).Select(Path.GetFileName).OrderBy(f => f).ToArray());
+            Assert.Equal(new[] { "w0.jpg", "w0_small.jpg" }, Uploaded(tag));
             Assert.Equal(1, Convert.ToInt32(Web("SELECT COUNT(*) FROM product WHERE number = @n")));
         }
         finally
